@@ -784,7 +784,7 @@ Public Class COMKP1510IN
     End Function
 
     Private Sub HabilitarDispositivo(dormir As Boolean)
-        If Not m_comunicacao.EnableDevice(m_configuracoes.CodigoEquipamento, dormir) Then
+        If m_comunicacao.EnableDevice(m_configuracoes.CodigoEquipamento, dormir) Then
             LogDebugSucesso("EnableDevice", $"código:{m_configuracoes.CodigoEquipamento}; dormir:{dormir}")
             Return
         End If

@@ -374,13 +374,13 @@ Public Class frmMAN_DIGITAIS
             .DataSource = tabela
             .Columns("NumeroIdentificador").HeaderText = m_traducao.TraduzPalavra("Nº Identificador", False, False, "")
             .Columns("NumeroIdentificador").Width = 120
-            .Columns("Nome").HeaderText = m_traducao.TraduzPalavra("Nome", False, False, "")
-            .Columns("Nome").Width = 230
+            .Columns("nome").HeaderText = m_traducao.TraduzPalavra("Nome", False, False, "")
+            .Columns("nome").Width = 230
             .Columns("DedoNome").HeaderText = m_traducao.TraduzPalavra("Dedo", False, False, "")
             .Columns("DedoNome").Width = 50
 
             .Columns("TemplateCodigo").Visible = False
-            .Columns("Dedo").Visible = False
+            .Columns("dedo").Visible = False
             .Columns("Template").Visible = False
         End With
 
@@ -469,10 +469,10 @@ Public Class frmMAN_DIGITAIS
                 .DataSource = tabela
                 .Columns("NumeroIdentificador").HeaderText = m_traducao.TraduzPalavra("Nº Identificador", False, False, "")
                 .Columns("NumeroIdentificador").Width = 120
-                ' Lookups by column name in DataGridView and DataTable ignore case, so "nome" here
-                ' finds the "Nome" column.
-                .Columns("nome").HeaderText = m_traducao.TraduzPalavra("Nome", False, False, "")
-                .Columns("nome").Width = 230
+                ' Column lookups are written in the bound column's own case: Mono's DataGridView
+                ' matches column names case-sensitively.
+                .Columns("Nome").HeaderText = m_traducao.TraduzPalavra("Nome", False, False, "")
+                .Columns("Nome").Width = 230
                 .Columns("DedoNome").HeaderText = m_traducao.TraduzPalavra("Dedo", False, False, "")
                 .Columns("DedoNome").Width = 50
 

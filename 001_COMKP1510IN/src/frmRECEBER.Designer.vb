@@ -26,9 +26,9 @@ Partial Class frmRECEBER
         Me.lblSUBTITULO = New System.Windows.Forms.Label()
         Me.lblEQUIPAMENTO = New System.Windows.Forms.Label()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
-        Me.pnlCOMUNICACAO = New Galnelia.ControlsNet.secPANEL()
+        Me.pnlCOMUNICACAO = New Secullum.ControlsNet.secPANEL()
         Me.lblSTATUS_COMUNICACAO = New System.Windows.Forms.Label()
-        Me.btnCANCELAR_COMUNICACAO = New Galnelia.ControlsNet.secBOTAO()
+        Me.btnCANCELAR_COMUNICACAO = New Secullum.ControlsNet.secBOTAO()
         Me.prbCOMUNICANDO = New System.Windows.Forms.ProgressBar()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlCOMUNICACAO.SuspendLayout()
@@ -141,8 +141,8 @@ Partial Class frmRECEBER
     Friend WithEvents lblSUBTITULO As System.Windows.Forms.Label
     Friend WithEvents lblEQUIPAMENTO As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents pnlCOMUNICACAO As Galnelia.ControlsNet.secPANEL
+    Friend WithEvents pnlCOMUNICACAO As Secullum.ControlsNet.secPANEL
     Friend WithEvents lblSTATUS_COMUNICACAO As System.Windows.Forms.Label
-    Friend WithEvents btnCANCELAR_COMUNICACAO As Galnelia.ControlsNet.secBOTAO
+    Friend WithEvents btnCANCELAR_COMUNICACAO As Secullum.ControlsNet.secBOTAO
     Friend WithEvents prbCOMUNICANDO As System.Windows.Forms.ProgressBar
 End Class

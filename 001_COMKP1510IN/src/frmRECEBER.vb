@@ -1,4 +1,4 @@
-Imports Galnelia.Traducao
+Imports Secullum.Traducao
 
 Public Class frmRECEBER
 
