@@ -99,6 +99,13 @@ Public Class BancoDeDados
     End Function
 
     ''' <summary>
+    ''' The table the query gives on the connection RetornaConexao builds.
+    ''' </summary>
+    Public Function RetornaTabela(sql As String) As DataTable
+        Return RetornaConexao().RetornaTabela(sql)
+    End Function
+
+    ''' <summary>
     ''' Reads the text in three-digit groups, each minus 43 giving a character code; "108" gives
     ''' Chr(65). One or two trailing digits are dropped, and a non-numeric group throws.
     ''' </summary>

@@ -65,45 +65,45 @@ Public Class ComunicacaoKP1510
 
 #Region "DLL's"
 
-    Private Declare Function KP1510_ConfigurarEnderecoIP Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NovoEnderecoIP As String) As Integer
-    Private Declare Function KP1510_ConfigurarGateWay Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef GateWay As String) As Integer
-    Private Declare Function KP1510_ConfigurarMascaraRede Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef Mascara As String) As Integer
-    Private Declare Function KP1510_ConfigurarDataHoraEquipamento Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef DataHora As String) As Integer
-    Private Declare Function KP1510_ConfigurarComunicacaoComSenha Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NovaChaveAcesso As String) As Integer
-    Private Declare Function KP1510_ConfigurarEmpregador Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef RazaoSocial As String, ByRef Identificador As String, ByRef NumeroIdentificador As String, ByRef NumeroCEI As String, ByRef Endereco As String) As Integer
-    Private Declare Function KP1510_RevogarPrivilegiosAdministrativos Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String) As Integer
+    Private Declare Function KP1510_ConfigurarEnderecoIP Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NovoEnderecoIP As String) As Integer
+    Private Declare Function KP1510_ConfigurarGateWay Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal GateWay As String) As Integer
+    Private Declare Function KP1510_ConfigurarMascaraRede Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal Mascara As String) As Integer
+    Private Declare Function KP1510_ConfigurarDataHoraEquipamento Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal DataHora As String) As Integer
+    Private Declare Function KP1510_ConfigurarComunicacaoComSenha Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NovaChaveAcesso As String) As Integer
+    Private Declare Function KP1510_ConfigurarEmpregador Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal RazaoSocial As String, ByVal Identificador As String, ByVal NumeroIdentificador As String, ByVal NumeroCEI As String, ByVal Endereco As String) As Integer
+    Private Declare Function KP1510_RevogarPrivilegiosAdministrativos Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String) As Integer
 
-    Private Declare Function KP1510_RecuperarDadosFabricante Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal Fabricante As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarModeloEquipamento Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal Modelo As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroSerie Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal NumeroSerie As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarMacAddress Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal MacAddress As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarVersaoFirmware Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal VersaoFirmware As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarEnderecoIP Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal EnderecoIP As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarGateWay Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal GateWay As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarDataHoraEquipamento Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal DataHora As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarStatusEquipamento Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal Status As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroEmpregadosCadastrados Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal QuantidadeEmpregados As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroAdministradoresCadastrados Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal QuantidadeAdministradores As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroDigitaisCadastradas Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal QuantidadeTemplates As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroMaxDigitais Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal NumeroMaxDigitais As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroMaxRegistrosMRP Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal NumeroMaxRegistrosMRP As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroMaxUsuarios Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal NumeroMaxUsuarios As IntPtr) As Integer
-    Private Declare Function KP1510_RecuperarNumeroSenhasCadastradas Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByVal NumeroSenhasCadastradas As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarDadosFabricante Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal Fabricante As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarModeloEquipamento Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal Modelo As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroSerie Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroSerie As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarMacAddress Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal MacAddress As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarVersaoFirmware Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal VersaoFirmware As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarEnderecoIP Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal EnderecoIP As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarGateWay Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal GateWay As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarDataHoraEquipamento Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal DataHora As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarStatusEquipamento Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal Status As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroEmpregadosCadastrados Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal QuantidadeEmpregados As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroAdministradoresCadastrados Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal QuantidadeAdministradores As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroDigitaisCadastradas Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal QuantidadeTemplates As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroMaxDigitais Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroMaxDigitais As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroMaxRegistrosMRP Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroMaxRegistrosMRP As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroMaxUsuarios Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroMaxUsuarios As IntPtr) As Integer
+    Private Declare Function KP1510_RecuperarNumeroSenhasCadastradas Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroSenhasCadastradas As IntPtr) As Integer
 
-    Private Declare Function KP1510_CadastrarEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NomeEmpregado As String, ByRef SenhaEmpregado As String, ByRef NumeroCartao As String, ByRef NumeroPIS As String, ByRef NumeroCPF As String, ByRef TipoUsuario As String) As Integer
-    Private Declare Function KP1510_AlterarDadosEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NomeEmpregado As String, ByRef SenhaEmpregado As String, ByRef NumeroCartao As String, ByRef NumeroPIS As String, ByRef NumeroCPF As String, ByRef TipoUsuario As String) As Integer
-    Private Declare Function KP1510_ExcluirEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NumeroPIS As String) As Integer
-    Private Declare Function KP1510_ListarEmpregadosCadastrados Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef CaminhoArquivosEmpregados As String) As Integer
+    Private Declare Function KP1510_CadastrarEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NomeEmpregado As String, ByVal SenhaEmpregado As String, ByVal NumeroCartao As String, ByVal NumeroPIS As String, ByVal NumeroCPF As String, ByVal TipoUsuario As String) As Integer
+    Private Declare Function KP1510_AlterarDadosEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NomeEmpregado As String, ByVal SenhaEmpregado As String, ByVal NumeroCartao As String, ByVal NumeroPIS As String, ByVal NumeroCPF As String, ByVal TipoUsuario As String) As Integer
+    Private Declare Function KP1510_ExcluirEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroPIS As String) As Integer
+    Private Declare Function KP1510_ListarEmpregadosCadastrados Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal CaminhoArquivosEmpregados As String) As Integer
 
-    Private Declare Function KP1510_CadastrarDigitaisEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NumeroPIS As String, ByVal NumeroDedo As Integer, ByRef HashTemplate As String) As Integer
-    Private Declare Function KP1510_ExcluirDigitaisEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NumeroPIS As String) As Integer
-    Private Declare Function KP1510_ListarDigitaisEmpregado Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef NumeroPIS As String, ByRef CaminhoParaArquivo As String) As Integer
-    Private Declare Function KP1510_ListarTodasDigitaisCadastradas Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, ByRef CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_CadastrarDigitaisEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroPIS As String, ByVal NumeroDedo As Integer, ByVal HashTemplate As String) As Integer
+    Private Declare Function KP1510_ExcluirDigitaisEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroPIS As String) As Integer
+    Private Declare Function KP1510_ListarDigitaisEmpregado Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal NumeroPIS As String, ByVal CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_ListarTodasDigitaisCadastradas Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, ByVal CaminhoParaArquivo As String) As Integer
 
-    Private Declare Function KP1510_ExportaAFDRegistro2 Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, NSR As Integer, ByRef CaminhoParaArquivo As String) As Integer
-    Private Declare Function KP1510_ExportaAFDRegistro3 Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, NSR As Integer, ByRef CaminhoParaArquivo As String) As Integer
-    Private Declare Function KP1510_ExportaAFDRegistro4 Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, NSR As Integer, ByRef CaminhoParaArquivo As String) As Integer
-    Private Declare Function KP1510_ExportaAFDRegistro5 Lib "Keypass1510.dll" (ByRef EnderecoIPAtual As String, ByRef ChaveAcesso As String, ByRef Porta As String, NSR As Integer, ByRef CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_ExportaAFDRegistro2 Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, NSR As Integer, ByVal CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_ExportaAFDRegistro3 Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, NSR As Integer, ByVal CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_ExportaAFDRegistro4 Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, NSR As Integer, ByVal CaminhoParaArquivo As String) As Integer
+    Private Declare Function KP1510_ExportaAFDRegistro5 Lib "Keypass1510.dll" (ByVal EnderecoIPAtual As String, ByVal ChaveAcesso As String, ByVal Porta As String, NSR As Integer, ByVal CaminhoParaArquivo As String) As Integer
 
 #End Region
 
