@@ -294,7 +294,8 @@ Public Class COMKP1510IN
                     funcionario.Privilegio = TipoPrivilegio.CommomUser
                     funcionario.NumeroIdentificador = linhaFuncionario.Substring(0, 20).TrimStart("0"c)
 
-                    If String.IsNullOrEmpty(funcionario.Pis) Then
+                    ' The PIS is already padded here, so a blank one is all zeros.
+                    If String.IsNullOrEmpty(TirarZerosAEsquerda(funcionario.Pis)) Then
                         erroSalvar = True
                         Continue While
                     End If
