@@ -13,6 +13,8 @@ Public Class Ambiente
     Public ReadOnly RelogioKP1510 As String = Path.Combine(Pasta, "relogio-kp1510")
     Public Shared ReadOnly ArquivoBanco As String = Path.Combine(Windows.Forms.Application.StartupPath, "..", "psec.dat")
 
+    Public Shared ReadOnly LogKeyPass As String = Path.Combine(Windows.Forms.Application.StartupPath, "Log-KeyPass.txt")
+
     Public Sub New()
         Directory.CreateDirectory(RelogioKP1510IN)
         Directory.CreateDirectory(RelogioKP1510)
@@ -26,6 +28,8 @@ Public Class Ambiente
         COMKP1510.modPRINCIPAL.CodigoEquipamento = 1
         COMKP1510.modPRINCIPAL.BatidasAutomatico = True
 
+        Mensagens.Clear()
+        File.Delete(LogKeyPass)
         File.Delete(ArquivoBanco)
         Executar(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "psec.sql")))
     End Sub
@@ -82,5 +86,58 @@ Public Class Ambiente
             Return processo.ExitCode
         End Using
     End Function
+
+    ''' <summary>
+    ''' Runs a private method of a screen as its own event would.
+    ''' </summary>
+    Public Shared Function Chamar(tela As Object, metodo As String, ParamArray argumentos As Object()) As Object
+        Return tela.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tela, argumentos)
+    End Function
+
+    Public Shared Sub Atribuir(tela As Object, campo As String, valor As Object)
+        tela.GetType().GetField(campo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(tela, valor)
+    End Sub
+
+    ''' <summary>
+    ''' The texts of the message boxes the screens opened in this test; each one is answered as a
+    ''' user closing it.
+    ''' </summary>
+    Public Shared ReadOnly Mensagens As New List(Of String)
+
+    Shared Sub New()
+        Dim vigia As New Threading.Thread(
+            Sub()
+                Do
+                    Dim telas As Windows.Forms.Form() = {}
+                    Try
+                        telas = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToArray()
+                    Catch ex As InvalidOperationException
+                    End Try
+                    For Each tela In telas
+                        Dim campo = tela.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        If campo IsNot Nothing AndAlso tela.Visible AndAlso tela.IsHandleCreated Then
+                            SyncLock Mensagens
+                                Mensagens.Add(CStr(campo.GetValue(tela)))
+                            End SyncLock
+                            tela.Invoke(Sub() tela.Close())
+                        End If
+                    Next
+                    Threading.Thread.Sleep(50)
+                Loop
+            End Sub) With {.IsBackground = True}
+        vigia.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Pumps the screen's messages until the condition holds.
+    ''' </summary>
+    Public Shared Sub Esperar(condicao As Func(Of Boolean))
+        Dim limite = Now.AddSeconds(20)
+        While Not condicao() AndAlso Now < limite
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(condicao())
+    End Sub
 
 End Class

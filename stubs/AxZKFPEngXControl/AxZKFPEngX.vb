@@ -1,8 +1,8 @@
 ' Stand-in for the fingerprint scanner and its ActiveX control (AxZKFPEngX), which can't be had
 ' here. The finger on the scanner is the file named by the environment variable ZKFP_DEDO, else
 ' dedo.txt beside this assembly: its first line is the template the reading gives, its second
-' line the reading's quality. With no such file the capture fails. The image is a blank
-' placeholder.
+' line the reading's quality. While a capture runs, each time the file is written anew a finger
+' is placed and read. The image is a blank placeholder.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.IO
@@ -29,7 +29,10 @@ Public Class AxZKFPEngX
     Implements ISupportInitialize
 
     Private m_iniciado As Boolean
+    Private m_capturando As Boolean
+    Private m_ultimaLeitura As Date
     Private m_template As String
+    Private WithEvents m_leitor As New Timer() With {.Interval = 100, .Enabled = True}
 
     Public Event OnCapture(sender As Object, e As IZKFPEngXEvents_OnCaptureEvent)
     Public Event OnFeatureInfo(sender As Object, e As IZKFPEngXEvents_OnFeatureInfoEvent)
@@ -38,6 +41,11 @@ Public Class AxZKFPEngX
     Public Property OcxState As AxHost.State
 
     Public ReadOnly Property LastQuality As Integer
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then m_leitor.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
 
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
     End Sub
@@ -52,30 +60,35 @@ Public Class AxZKFPEngX
 
     Public Sub EndEngine()
         m_iniciado = False
+        m_capturando = False
     End Sub
 
     Public Sub CancelCapture()
+        m_capturando = False
     End Sub
 
     ''' <summary>
-    ''' Reads the finger now on the scanner and raises OnFeatureInfo and OnCapture on this
-    ''' control's own thread, as the ActiveX control does, whatever thread calls it.
+    ''' Starts reading: the finger now on the scanner, then each one placed later, is read on this
+    ''' control's own thread, which raises OnFeatureInfo and OnCapture, whatever thread calls this.
     ''' </summary>
     Public Sub BeginCapture()
+        m_ultimaLeitura = Date.MinValue
+        m_capturando = m_iniciado
+    End Sub
+
+    Private Sub m_leitor_Tick(sender As Object, e As EventArgs) Handles m_leitor.Tick
         Dim arquivo = Environment.GetEnvironmentVariable("ZKFP_DEDO")
         If String.IsNullOrEmpty(arquivo) Then arquivo = Path.Combine(Path.GetDirectoryName(GetType(AxZKFPEngX).Assembly.Location), "dedo.txt")
-        Dim leitura = If(m_iniciado AndAlso File.Exists(arquivo), File.ReadAllLines(arquivo), New String() {})
-        Dim lido = leitura.Length >= 2 AndAlso leitura(0).Trim() <> ""
+        If Not m_capturando OrElse Not File.Exists(arquivo) OrElse File.GetLastWriteTimeUtc(arquivo) = m_ultimaLeitura Then Return
 
-        BeginInvoke(New MethodInvoker(
-            Sub()
-                If lido Then
-                    m_template = leitura(0).Trim()
-                    _LastQuality = CInt(leitura(1))
-                    RaiseEvent OnFeatureInfo(Me, New IZKFPEngXEvents_OnFeatureInfoEvent(If(_LastQuality > 0, 0, 1)))
-                End If
-                RaiseEvent OnCapture(Me, New IZKFPEngXEvents_OnCaptureEvent(lido))
-            End Sub))
+        m_ultimaLeitura = File.GetLastWriteTimeUtc(arquivo)
+        Dim leitura = File.ReadAllLines(arquivo)
+        Dim lido = leitura.Length >= 2 AndAlso leitura(0).Trim() <> "" AndAlso Integer.TryParse(leitura(1), _LastQuality)
+        If lido Then
+            m_template = leitura(0).Trim()
+            RaiseEvent OnFeatureInfo(Me, New IZKFPEngXEvents_OnFeatureInfoEvent(If(_LastQuality > 0, 0, 1)))
+        End If
+        RaiseEvent OnCapture(Me, New IZKFPEngXEvents_OnCaptureEvent(lido))
     End Sub
 
     Public Function GetTemplateAsString() As String
@@ -88,7 +101,9 @@ Public Class AxZKFPEngX
 
     Public Function GetFingerImage(ByRef imagem As Object) As Boolean
         Using bitmap As New Bitmap(87, 100), fluxo As New MemoryStream()
-            Graphics.FromImage(bitmap).Clear(Color.White)
+            Using desenho = Graphics.FromImage(bitmap)
+                desenho.Clear(Color.White)
+            End Using
             bitmap.Save(fluxo, Imaging.ImageFormat.Png)
             imagem = fluxo.ToArray()
         End Using
