@@ -35,14 +35,14 @@ Public MustInherit Class ConexaoBase
     Private ReadOnly m_valores As New List(Of KeyValuePair(Of TiposCampos, Object))
 
     Protected ReadOnly StringConexao As String
+    Private ReadOnly Marcador As String
 
-    Protected Sub New(stringConexao As String)
+    Protected Sub New(stringConexao As String, marcador As String)
         Me.StringConexao = stringConexao
+        Me.Marcador = marcador
     End Sub
 
     Protected MustOverride Function CriarConexao() As DbConnection
-
-    Protected MustOverride ReadOnly Property Marcador As String
 
     Public Function RetornaTabela(sql As String, Optional tempoLimite As Integer = 0) As DataTable Implements IDBConnection.RetornaTabela
         Dim tabela As New DataTable()
@@ -128,55 +128,37 @@ Public Class clsACCESS
     Inherits ConexaoBase
 
     Public Sub New(stringConexao As String)
-        MyBase.New(stringConexao)
+        MyBase.New(stringConexao, "@")
     End Sub
 
     Protected Overrides Function CriarConexao() As DbConnection
         Dim arquivo = New DbConnectionStringBuilder() With {.ConnectionString = StringConexao}("Data Source").ToString()
         Return New Mono.Data.Sqlite.SqliteConnection("Data Source=" & arquivo.Replace("\"c, "/"c) & ";Version=3")
     End Function
-
-    Protected Overrides ReadOnly Property Marcador As String
-        Get
-            Return "@"
-        End Get
-    End Property
 End Class
 
 Public Class clsSQLSERVER
     Inherits ConexaoBase
 
     Public Sub New(stringConexao As String)
-        MyBase.New(stringConexao)
+        MyBase.New(stringConexao, "@")
     End Sub
 
     Protected Overrides Function CriarConexao() As DbConnection
         Return New SqlClient.SqlConnection(StringConexao)
     End Function
-
-    Protected Overrides ReadOnly Property Marcador As String
-        Get
-            Return "@"
-        End Get
-    End Property
 End Class
 
 Public Class clsORACLE
     Inherits ConexaoBase
 
     Public Sub New(stringConexao As String)
-        MyBase.New(stringConexao)
+        MyBase.New(stringConexao, ":")
     End Sub
 
     Protected Overrides Function CriarConexao() As DbConnection
         Return New OracleClient.OracleConnection(StringConexao)
     End Function
-
-    Protected Overrides ReadOnly Property Marcador As String
-        Get
-            Return ":"
-        End Get
-    End Property
 End Class
 
 Public Class clsMS_ORACLE
