@@ -77,15 +77,14 @@ Public Class Ambiente
     ''' Copies a program with its libraries into the folder and runs it there as the attendance
     ''' system does, waiting for it to end.
     ''' </summary>
-    Public Function Executar(programa As String, argumentos As String) As Integer
+    Public Sub IniciarPrograma(programa As String, argumentos As String)
         For Each arquivo In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
             If arquivo.EndsWith(".exe") OrElse arquivo.EndsWith(".dll") Then File.Copy(arquivo, Path.Combine(Pasta, Path.GetFileName(arquivo)), True)
         Next
         Using processo = Process.Start(New ProcessStartInfo("mono", programa & " " & argumentos) With {.WorkingDirectory = Pasta, .UseShellExecute = False})
             Assert.True(processo.WaitForExit(60000), programa & " " & argumentos & " did not end")
-            Return processo.ExitCode
         End Using
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Runs a private method of a screen as its own event would.

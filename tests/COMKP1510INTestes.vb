@@ -181,7 +181,7 @@ Public Class COMKP1510INTestes
         m_ambiente.Escrever("emp_sai.txt", Ambiente.LinhaEmpregador("0", "12345678000199", "Rua A", "", "Padaria"))
         m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("7", "Ana", "111", "I"))
 
-        m_ambiente.Executar("COMKP1510IN.exe", "1 ENV /DataHora /empregador /lista")
+        m_ambiente.IniciarPrograma("COMKP1510IN.exe", "1 ENV /DataHora /empregador /lista")
 
         Dim log = m_ambiente.Ler("log.txt")
         Assert.Contains("Data e Hora enviados com sucesso.", log)

@@ -140,7 +140,7 @@ Public Class COMKP1510Testes
         Configurar()
         m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("1", "Ana", "111", "I"))
 
-        m_ambiente.Executar("COMKP1510.exe", "1 ENV /DataHora /lista")
+        m_ambiente.IniciarPrograma("COMKP1510.exe", "1 ENV /DataHora /lista")
 
         Dim log = m_ambiente.Ler("Log-KeyPass.txt")
         Assert.Contains("Data e hora enviada com êxito", log)
@@ -151,7 +151,7 @@ Public Class COMKP1510Testes
 
     <Fact>
     Public Sub InicioSemConfiguracoesAvisaETermina()
-        m_ambiente.Executar("COMKP1510.exe", "1 ENV /datahora")
+        m_ambiente.IniciarPrograma("COMKP1510.exe", "1 ENV /datahora")
 
         Assert.Contains("Arquivo de configurações não encontrado", m_ambiente.Ler("Log-KeyPass.txt"))
         Assert.Equal("", LerRelogio("relogio.txt"))
@@ -162,7 +162,7 @@ Public Class COMKP1510Testes
         Configurar(ultimoNsr:="1")
         Relogio("marcacoes.txt", "1|14122026|0800|12345678901", "2|15122026|1205|12345678902")
 
-        m_ambiente.Executar("COMKP1510.exe", "1 REC /coleta")
+        m_ambiente.IniciarPrograma("COMKP1510.exe", "1 REC /coleta")
 
         Assert.Equal({"0000000023151220261205012345678902"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "registros.txt")))
         Assert.Contains("UltimoNSR=2", m_ambiente.Ler("000000001.cfg"))
