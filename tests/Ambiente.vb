@@ -128,6 +128,17 @@ Public Class Ambiente
     End Sub
 
     ''' <summary>
+    ''' Clicks a row of a grid through the grid's own mouse handling, as a user does.
+    ''' </summary>
+    Public Shared Sub Clicar(grade As DataGridView, linha As Integer)
+        Dim area = grade.GetRowDisplayRectangle(linha, True)
+        Dim clique As New MouseEventArgs(MouseButtons.Left, 1, area.X + area.Width \ 2, area.Y + area.Height \ 2, 0)
+        For Each metodo In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grade, {clique})
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Pumps the screen's messages until the condition holds.
     ''' </summary>
     Public Shared Sub Esperar(condicao As Func(Of Boolean))

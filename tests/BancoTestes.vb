@@ -56,4 +56,18 @@ Public Class BancoTestes
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UmCliqueSelecionaTodasAsDigitaisDoIdentificador()
+        Ambiente.Executar("INSERT INTO funcionarios (id, nome, n_pis, n_identificador) VALUES (11, 'Bia', '2', '2')")
+        Ambiente.Executar("INSERT INTO funcionarios_digitais (funcionario_id, template, dedo, template_codigo, tipo_biometria) VALUES (10, @p0, 1, '1 - 1', 17), (11, @p0, 0, '2 - 0', 17), (11, @p0, 3, '2 - 3', 17)", New Byte() {65})
+
+        Using tela As New frmMAN_DIGITAIS()
+            tela.Show()
+            Ambiente.Clicar(tela.dgvDIGITAIS_SISTEMA, 2)
+
+            Ambiente.Esperar(Function() tela.dgvDIGITAIS_SISTEMA.SelectedRows.Count = 2)
+            Assert.All(tela.dgvDIGITAIS_SISTEMA.SelectedRows.Cast(Of DataGridViewRow), Sub(linha) Assert.Equal("2", linha.Cells("NumeroIdentificador").Value.ToString()))
+        End Using
+    End Sub
+
 End Class

@@ -41,10 +41,17 @@ Public Class COMKP1510INTestes
         Relogio("usuarios.txt", "1|Ana|0|0|012345678901||1", "2|Bia|0|14|012345678902||2")
         Relogio("digitais.txt", "1|0|1|T1")
 
-        Dim tabela = New COMKP1510IN.COMKP1510IN().ReceberStatusDoEquipamento()
+        Using tela As New frmCONFIGURACOES()
+            tela.Show()
+            tela.tcCONFIGS.SelectedTab = tela.tabSTATUS
+            Application.DoEvents()
+            Assert.True(tela.tabSTATUS.ClientRectangle.Contains(tela.lnkLISTAR_STATUS.Bounds) AndAlso tela.tabSTATUS.ClientRectangle.Contains(tela.dgvGRADE.Bounds))
 
-        Assert.Equal({"2.1", "1", "2", "1", "3000", "100000"}, tabela.Rows.Cast(Of DataRow).Select(Function(r) r("Valor").ToString()).ToArray())
-        Assert.Equal("No. de Usuários cadastrados", tabela.Rows(2)("Informacao"))
+            Ambiente.Chamar(tela, "lnkLISTAR_STATUS_LinkClicked", tela.lnkLISTAR_STATUS, Nothing)
+
+            Assert.Equal({"2.1", "1", "2", "1", "3000", "100000"}, tela.dgvGRADE.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Valor").Value.ToString()).ToArray())
+            Assert.Equal("No. de Usuários cadastrados", tela.dgvGRADE.Rows(2).Cells("Informacao").Value)
+        End Using
     End Sub
 
     <Fact>

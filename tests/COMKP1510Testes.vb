@@ -98,6 +98,7 @@ Public Class COMKP1510Testes
         Relogio("empregados.txt", "00000000222|Bia|||||0", "00000000333|Caio||3|||0")
         m_ambiente.Escrever("fun_sai.txt",
                             Ambiente.LinhaFuncionario("1", "Ana", "111", "I"),
+                            Ambiente.LinhaFuncionario("5", "Sem Pis", "", "I"),
                             Ambiente.LinhaFuncionario("2", "Beatriz", "222", "A"),
                             Ambiente.LinhaFuncionario("3", "Caio", "333", "E"))
 
@@ -105,7 +106,9 @@ Public Class COMKP1510Testes
 
         Assert.Equal("00000000111|Ana||1||0" & vbLf & "00000000222|Beatriz||2||0", LerRelogio("empregados.txt").Replace(vbCrLf, vbLf))
         Assert.Equal({"00000000111", "00000000222", "00000000333"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "envio_ok.txt")))
-        Assert.Contains("Funcionários enviados com êxito", File.ReadAllText(Ambiente.LogKeyPass))
+        Dim log = File.ReadAllText(Ambiente.LogKeyPass)
+        Assert.Contains("Alguns funcionários não possuem PIS e por isso não foram enviados", log)
+        Assert.Contains("Funcionários enviados com êxito", log)
     End Sub
 
     <Fact>
@@ -235,6 +238,24 @@ Public Class COMKP1510Testes
             Assert.Equal({"12345678901 Ana B KP-12345678901-1", "22222222222  A KP-22222222222-0"},
                          tela.dgvDIGITAIS_EQUIPAMENTO.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells("n_pis").Value, r.Cells("nome").Value, r.Cells("dedo").Value, r.Cells("template_codigo").Value)).ToArray())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub UmCliqueSelecionaAsDigitaisDoFuncionarioEEnviarMantemTodas()
+        Configurar()
+        Ambiente.Executar("INSERT INTO funcionarios (id, nome, n_pis) VALUES (10, 'Ana', '12345678901'), (11, 'Bia', '22222222222')")
+        Ambiente.Executar("INSERT INTO funcionarios_digitais (funcionario_id, template, dedo, template_codigo) VALUES (10, @p0, 0, 'KP-12345678901-0'), (10, @p0, 1, 'KP-12345678901-1'), (11, @p0, 0, 'KP-22222222222-0')", Text.Encoding.ASCII.GetBytes("T"))
+        Relogio("empregados.txt", "12345678901|Ana||1||0", "22222222222|Bia||2||0")
+
+        Using tela As New frmMANUTENCAO_BIOMETRIA()
+            tela.Show()
+            Ambiente.Clicar(tela.dgvDIGITAIS_SISTEMA, 1)
+            Ambiente.Esperar(Function() tela.dgvDIGITAIS_SISTEMA.SelectedRows.Count = 2)
+
+            tela.btnENVIAR.PerformClick()
+        End Using
+
+        Assert.Equal({"12345678901|0|T", "12345678901|1|T"}, LerRelogio("digitais.txt").Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(l) l).ToArray())
     End Sub
 
     ''' <summary>

@@ -340,13 +340,13 @@ Partial Class frmCONFIGURACOES
         Me.tcCONFIGS.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tcCONFIGS.Size = New System.Drawing.Size(498, 237)
         Me.tcCONFIGS.Controls.Add(Me.tabCOMUNICACAO)
         Me.tcCONFIGS.Controls.Add(Me.tabSTATUS)
         Me.tcCONFIGS.Font = New System.Drawing.Font("Verdana", 8.25!)
         Me.tcCONFIGS.Location = New System.Drawing.Point(13, 50)
         Me.tcCONFIGS.Name = "tcCONFIGS"
         Me.tcCONFIGS.SelectedIndex = 0
-        Me.tcCONFIGS.Size = New System.Drawing.Size(498, 237)
         Me.tcCONFIGS.TabIndex = 3
         '
         'lblVERSAO

@@ -320,11 +320,12 @@ Public Class frmMAN_DIGITAIS
     End Sub
 
     Private Sub dgvDIGITAIS_EQUIPAMENTO_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDIGITAIS_EQUIPAMENTO.CellClick
-        AgruparBiometriasFuncionario(dgvDIGITAIS_EQUIPAMENTO, e.RowIndex)
+        ' Posted, so that the grouping runs after the grid has applied its own click selection.
+        BeginInvoke(New MethodInvoker(Sub() AgruparBiometriasFuncionario(dgvDIGITAIS_EQUIPAMENTO, e.RowIndex)))
     End Sub
 
     Private Sub dgvDIGITAIS_SISTEMA_CellClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvDIGITAIS_SISTEMA.CellClick
-        AgruparBiometriasFuncionario(dgvDIGITAIS_SISTEMA, e.RowIndex)
+        BeginInvoke(New MethodInvoker(Sub() AgruparBiometriasFuncionario(dgvDIGITAIS_SISTEMA, e.RowIndex)))
     End Sub
 
 #End Region

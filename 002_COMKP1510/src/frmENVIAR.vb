@@ -145,7 +145,8 @@ Public Class frmENVIAR
                     ' For example, PIS "123" becomes "00000000123".
                     Dim pis As String = linha.Substring(74, 20).Trim.PadLeft(11, "0"c)
                     Dim senha As String = TiraZerosEsquerda(linha.Substring(96, 6))
-                    If Not String.IsNullOrEmpty(pis) Then
+                    ' The PIS is already padded here, so a blank one is all zeros.
+                    If Not String.IsNullOrEmpty(TiraZerosEsquerda(pis)) Then
                         ' An unknown letter leaves tipoAcao with the previous line's value.
                         Select Case linha.Substring(95, 1)
                             Case "I"

@@ -269,12 +269,13 @@ Public Class frmMANUTENCAO_BIOMETRIA
     End Sub
 
     Private Sub dgvDIGITAIS_SISTEMA_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvDIGITAIS_SISTEMA.CellClick
-        AgruparLista(dgvDIGITAIS_SISTEMA, e.RowIndex)
+        ' Posted, so that the grouping runs after the grid has applied its own click selection.
+        BeginInvoke(New MethodInvoker(Sub() AgruparLista(dgvDIGITAIS_SISTEMA, e.RowIndex)))
 
     End Sub
 
     Private Sub dgvDIGITAIS_EQUIPAMENTO_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvDIGITAIS_EQUIPAMENTO.CellClick
-        AgruparLista(dgvDIGITAIS_EQUIPAMENTO, e.RowIndex)
+        BeginInvoke(New MethodInvoker(Sub() AgruparLista(dgvDIGITAIS_EQUIPAMENTO, e.RowIndex)))
 
     End Sub
 

@@ -1,7 +1,7 @@
 ' Stand-in for the maker's data library Secullum.DBA, which no registry serves. One shared
 ' implementation builds each statement with every value as a parameter; each class only chooses
 ' its connection and parameter marker. clsACCESS opens the Access file as an SQLite database,
-' since the Jet engine can't be had here.
+' since the Jet engine can't be had here; like Access, it fails on a missing file and creates none.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Data.Common
@@ -133,7 +133,7 @@ Public Class clsACCESS
 
     Protected Overrides Function CriarConexao() As DbConnection
         Dim arquivo = New DbConnectionStringBuilder() With {.ConnectionString = StringConexao}("Data Source").ToString()
-        Return New Mono.Data.Sqlite.SqliteConnection("Data Source=" & arquivo.Replace("\"c, "/"c) & ";Version=3")
+        Return New Mono.Data.Sqlite.SqliteConnection("Data Source=" & arquivo.Replace("\"c, "/"c) & ";Version=3;FailIfMissing=True")
     End Function
 End Class
 
