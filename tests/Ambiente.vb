@@ -29,6 +29,7 @@ Public Class Ambiente
         COMKP1510.modPRINCIPAL.BatidasAutomatico = True
 
         Mensagens.Clear()
+        Resposta = Windows.Forms.DialogResult.None
         File.Delete(LogKeyPass)
         File.Delete(ArquivoBanco)
         Executar(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "psec.sql")))
@@ -103,6 +104,11 @@ Public Class Ambiente
     ''' </summary>
     Public Shared ReadOnly Mensagens As New List(Of String)
 
+    ''' <summary>
+    ''' The button pressed on each message box; None closes the box.
+    ''' </summary>
+    Public Shared Resposta As Windows.Forms.DialogResult
+
     Shared Sub New()
         Dim vigia As New Threading.Thread(
             Sub()
@@ -118,7 +124,7 @@ Public Class Ambiente
                             SyncLock Mensagens
                                 Mensagens.Add(CStr(campo.GetValue(tela)))
                             End SyncLock
-                            tela.Invoke(Sub() tela.Close())
+                            tela.Invoke(Sub() If Resposta = Windows.Forms.DialogResult.None Then tela.Close() Else tela.DialogResult = Resposta)
                         End If
                     Next
                     Threading.Thread.Sleep(50)

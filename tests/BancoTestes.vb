@@ -35,11 +35,11 @@ Public Class BancoTestes
 
     <Fact>
     Public Sub DigitaisLocaisSelecionadasSaoApagadas()
-        Ambiente.Executar("INSERT INTO funcionarios_digitais (funcionario_id, template, dedo, template_codigo, tipo_biometria) VALUES (10, @p0, 1, '1 - 1', 17), (10, @p0, 4, '1 - 4', 17)", New Byte() {65})
+        Ambiente.Executar("INSERT INTO funcionarios_digitais (funcionario_id, template, dedo, template_codigo, tipo_biometria) VALUES (10, @p0, 1, '1 - 1', 17), (10, @p0, 4, '1 - 4', 17), (10, @p0, 1, 'KP-012345678901-1', NULL)", New Byte() {65})
 
         Call New COMKP1510IN.COMKP1510IN().ApagaBiometrias({Funcionario("1", New Digital With {.Dedo = 1})}.ToList())
 
-        Assert.Equal("4", Assert.Single(Ambiente.Consultar("select dedo from funcionarios_digitais").Rows.Cast(Of DataRow))(0).ToString())
+        Assert.Equal({"1 - 4", "KP-012345678901-1"}, Ambiente.Consultar("select template_codigo from funcionarios_digitais order by template_codigo").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
     End Sub
 
     <Fact>

@@ -78,12 +78,12 @@ Public Class COMKP1510INTestes
     <Fact>
     Public Sub EmpregadorVaiParaORelogio()
         Configurar()
-        m_ambiente.Escrever("emp_sai.txt", Ambiente.LinhaEmpregador("0", "12345678000199", "Rua São João, 10", "", "Padaria Pão Bom"))
+        m_ambiente.Escrever("emp_sai.txt", Ambiente.LinhaEmpregador("0", "12345678000199", "Rua São João, 10", "130000000000", "Padaria Pão Bom"))
 
         Dim retorno = New COMKP1510IN.COMKP1510IN().EnviarEmpregador()
 
         Assert.False(retorno.Erro, retorno.MensagemErro)
-        Assert.Equal("1|12345678000199||Padaria Pao Bom|Rua Sao Joao, 10", LerRelogio("empregador.txt").Trim())
+        Assert.Equal("1|12345678000199|130000000000|Padaria Pao Bom|Rua Sao Joao, 10", LerRelogio("empregador.txt").Trim())
     End Sub
 
     <Fact>
@@ -103,12 +103,12 @@ Public Class COMKP1510INTestes
         Relogio("usuarios.txt", "5|Velho Nome|0|0|000000000555||5")
         Relogio("digitais.txt", "5|0|1|T5")
         m_ambiente.Escrever("fun_sai.txt",
-                            Ambiente.LinhaFuncionario("7", "José", "111", "I"),
+                            Ambiente.LinhaFuncionario("7", "José Ícaro", "111", "I"),
                             Ambiente.LinhaFuncionario("8", "Novo Nome", "555", "A"))
 
         Call New COMKP1510IN.COMKP1510IN().EnviarFuncionarios()
 
-        Assert.Equal("7|Jose||0|000000000111||7" & vbLf & "8|Novo Nome||0|000000000555||8", LerRelogio("usuarios.txt").Trim().Replace(vbCrLf, vbLf))
+        Assert.Equal("7|Jose Icaro||0|000000000111||7" & vbLf & "8|Novo Nome||0|000000000555||8", LerRelogio("usuarios.txt").Trim().Replace(vbCrLf, vbLf))
         Assert.Equal("", LerRelogio("digitais.txt").Trim())
         Assert.Equal({"000000000111", "000000000555"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "envio_ok.txt")))
         Assert.Contains("Funcionários enviados com êxito", m_ambiente.Ler("log.txt"))
@@ -117,18 +117,51 @@ Public Class COMKP1510INTestes
     <Fact>
     Public Sub FuncionariosSemPisOuComIdentificadorDeOutroNaoVao()
         Configurar()
-        Relogio("usuarios.txt", "9|Outro|0|0|000000000999||9")
+        Relogio("usuarios.txt", "5|Velho|0|0|000000000555||5", "9|Outro|0|0|000000000999||9")
         m_ambiente.Escrever("fun_sai.txt",
-                            Ambiente.LinhaFuncionario("3", "Sem Pis", "", "I"),
-                            Ambiente.LinhaFuncionario("9", "Maria", "222", "I"))
+                            {Ambiente.LinhaFuncionario("3", "Sem Pis", "", "I"),
+                             Ambiente.LinhaFuncionario("9", "Velho", "555", "A"),
+                             Ambiente.LinhaFuncionario("9", "Maria", "222", "I")}.Concat(
+                            Enumerable.Range(1, 5).Select(Function(i) Ambiente.LinhaFuncionario("9", "Outra " & i, "70" & i, "I"))).ToArray())
 
         Call New COMKP1510IN.COMKP1510IN().EnviarFuncionarios()
 
-        Assert.Equal("9|Outro|0|0|000000000999||9", LerRelogio("usuarios.txt").Trim())
+        Assert.Equal("5|Velho|0|0|000000000555||5" & vbLf & "9|Outro|0|0|000000000999||9", LerRelogio("usuarios.txt").Trim().Replace(vbCrLf, vbLf))
         Dim log = m_ambiente.Ler("log.txt")
         Assert.Contains("Alguns funcionários não possuem PIS e por isso não foram enviados.", log)
         Assert.Contains("Não foi possível Incluir o funcionário 'Maria'. Verifique se seus dados estão corretos.", log)
+        Assert.Contains("Existem mais funcionários que não puderam ser enviados", log)
         Assert.DoesNotContain("Funcionários enviados com êxito", log)
+    End Sub
+
+    <Fact>
+    Public Sub EnvioEmCursoDesabilitaOsOutrosEnvios()
+        Configurar()
+        m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("7", "Ana", "111", "I"))
+        COMKP1510IN.ModPublico.Silence = False
+        Dim estados As New List(Of String)
+
+        Using tela As New frmENVIAR()
+            tela.Show()
+            tela.BeginInvoke(New MethodInvoker(Sub() estados.Add($"enviando:{tela.pnlCOMUNICACAO.Visible} links:{tela.lnkENVIAR_DATA_HORA.Enabled OrElse tela.lnkENVIAR_EMPRESA.Enabled}")))
+            Ambiente.Chamar(tela, "lnkENVIAR_FUNCIONARIOS_LinkClicked", tela.lnkENVIAR_FUNCIONARIOS, Nothing)
+        End Using
+
+        Assert.Equal({"enviando:True links:False"}, estados)
+    End Sub
+
+    <Fact>
+    Public Sub RecebimentoNaoRecomecaQuandoAJanelaVoltaAAtivar()
+        Configurar()
+        Relogio("marcacoes.txt", "1|012345678901|2026-03-04 07:00:00")
+        Dim tela As New frmRECEBER()
+        Dim ativar As Action = Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tela, {EventArgs.Empty})
+        tela.Show()
+        tela.BeginInvoke(ativar)
+
+        ativar()
+
+        Assert.Single(File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "log.txt")), Function(l) l.Contains("Recebimento dos dados concluído com sucesso"))
     End Sub
 
     <Fact>
@@ -170,6 +203,28 @@ Public Class COMKP1510INTestes
 
         Assert.False(New COMKP1510IN.COMKP1510IN().ApagarBiometrias({ana}.ToList()).Erro)
         Assert.Equal("", LerRelogio("digitais.txt").Trim())
+    End Sub
+
+    <Fact>
+    Public Sub ApagarNoRelogioDepoisDeListagemCanceladaSoApagaOQueAGradeMostra()
+        Configurar()
+        Relogio("usuarios.txt", "1|Ana|0|0|012345678901||1")
+        Relogio("digitais.txt", "1|0|1|TA")
+
+        Using tela As New frmMAN_DIGITAIS()
+            tela.Show()
+            tela.btnLISTAR.PerformClick()
+            Relogio("usuarios.txt", "1|Ana|0|0|012345678901||1", "2|Bia|0|0|012345678902||2")
+            Relogio("digitais.txt", "1|0|1|TA", "2|0|1|TB")
+            Ambiente.Atribuir(tela, "m_cancelou", True)
+            tela.btnLISTAR.PerformClick()
+            Threading.Thread.Sleep(1000)
+
+            tela.btnMARCAR_EQUIP.PerformClick()
+            tela.btnAPAGAR_EQUIP.PerformClick()
+        End Using
+
+        Assert.Equal("2|0|1|TB", LerRelogio("digitais.txt").Trim())
     End Sub
 
     <Fact>

@@ -115,12 +115,13 @@ Public Class COMKP1510Testes
     Public Sub FuncionarioJaCadastradoEResumidoNasFalhas()
         Configurar()
         Relogio("empregados.txt", "00000000222|Bia||2||0")
-        m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("2", "Bia", "222", "I"), Ambiente.LinhaFuncionario("4", "Duda", "444", "I"))
+        m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("2", "Bia", "222", "I"), Ambiente.LinhaFuncionario("5", "Eva", "555", "E"), Ambiente.LinhaFuncionario("4", "Duda", "444", "I"))
 
         Ambiente.Chamar(New frmENVIAR(), "EnviarFuncionarios")
 
         Dim log = File.ReadAllText(Ambiente.LogKeyPass)
         Assert.Contains("Não foi possível Incluir o funcionário 'Bia'. Verifique se ele já está cadastrado no REP.", log)
+        Assert.Contains("Não foi possível Excluir o funcionário 'Eva'. Verifique se ele já está cadastrado no REP.", log)
         Assert.DoesNotContain("Funcionários enviados com êxito", log)
         Assert.Contains("00000000444|Duda", LerRelogio("empregados.txt"))
     End Sub
@@ -129,11 +130,17 @@ Public Class COMKP1510Testes
     Public Sub FuncionariosEmArquivoTextoVaoParaUsuarios()
         Configurar(arquivoTexto:=True)
         m_ambiente.Escrever("fun_sai.txt", Ambiente.LinhaFuncionario("12", "Ana", "111", "I"))
+        Dim estados As New List(Of String)
         Dim tela As New frmENVIAR()
+        tela.Show()
         Ambiente.Atribuir(tela, "caminhoArquivo", Path.Combine(m_ambiente.Pasta, "Usuarios.txt"))
+        tela.BeginInvoke(New MethodInvoker(Sub() estados.Add($"enviando:{tela.pnlCOMUNICANDO.Visible} link:{tela.lnkFUNCIONARIOS.Enabled}")))
 
-        Ambiente.Chamar(tela, "EnviarFuncionarios")
+        Ambiente.Chamar(tela, "FazerEnvioFuncionarios")
 
+        Assert.Equal({"enviando:True link:False"}, estados)
+        Assert.True(tela.lnkFUNCIONARIOS.Enabled)
+        tela.Close()
         Assert.Equal({"00000000111" & vbTab & "Ana" & vbTab & vbTab & vbTab & "12"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "Usuarios.txt")))
         Assert.Equal("", LerRelogio("empregados.txt"))
     End Sub
@@ -178,15 +185,15 @@ Public Class COMKP1510Testes
         Dim pendrive = Path.Combine(m_ambiente.Pasta, "pendrive")
         Directory.CreateDirectory(pendrive)
         File.WriteAllLines(Path.Combine(pendrive, "Registros_1.txt"), {"12345678901" & vbTab & "14.12.2026" & vbTab & "08:00:00" & vbTab & "000000005"})
-        File.WriteAllLines(Path.Combine(pendrive, "Registros_2.txt"), {"12345678902" & vbTab & "15.12.2026" & vbTab & "12:05:30" & vbTab & "000000006"})
+        File.WriteAllLines(Path.Combine(pendrive, "Registros_2.txt"), {"12345678903" & vbTab & "15.12.2026" & vbTab & "13:00:00" & vbTab & "000000007", "12345678902" & vbTab & "15.12.2026" & vbTab & "12:05:30" & vbTab & "000000006"})
         Dim tela As New frmRECEBER()
         Ambiente.Atribuir(tela, "caminhoArquivo", pendrive)
         Ambiente.Atribuir(tela, "viaPendrive", True)
 
         Ambiente.Chamar(tela, "ReceberArquivoTexto")
 
-        Assert.Equal({"0000000063151220261205" & "12345678902"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "registros.txt")))
-        Assert.Equal("6", modPRINCIPAL.RetornaValorConfig("UltimoNSR"))
+        Assert.Equal({"0000000073151220261300" & "12345678903", "0000000063151220261205" & "12345678902"}, File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "registros.txt")))
+        Assert.Equal("7", modPRINCIPAL.RetornaValorConfig("UltimoNSR"))
     End Sub
 
     <Fact>
@@ -258,6 +265,23 @@ Public Class COMKP1510Testes
         Assert.Equal({"12345678901|0|T", "12345678901|1|T"}, LerRelogio("digitais.txt").Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(l) l).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ApagarLocalSoApagaADigitalSelecionada()
+        Configurar()
+        Ambiente.Executar("INSERT INTO funcionarios (id, nome, n_pis) VALUES (10, 'Ana', '12345678901')")
+        Ambiente.Executar("INSERT INTO funcionarios_digitais (funcionario_id, template, dedo, template_codigo) VALUES (10, @p0, 0, 'KP-12345678901-0'), (10, @p0, 1, 'KP-12345678901-1'), (10, @p0, 0, '1 - 0')", Text.Encoding.ASCII.GetBytes("T"))
+        Ambiente.Resposta = DialogResult.Yes
+
+        Using tela As New frmMANUTENCAO_BIOMETRIA()
+            tela.Show()
+            tela.dgvDIGITAIS_SISTEMA.ClearSelection()
+            tela.dgvDIGITAIS_SISTEMA.Rows(0).Selected = True
+            tela.btnAPAGAR_LOCAL.PerformClick()
+        End Using
+
+        Assert.Equal({"1 - 0", "KP-12345678901-1"}, Ambiente.Consultar("select template_codigo from funcionarios_digitais order by template_codigo").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
+    End Sub
+
     ''' <summary>
     ''' The employee fingerprint screen for Ana, with the scanner reading from a file of the test.
     ''' </summary>
@@ -280,6 +304,9 @@ Public Class COMKP1510Testes
         Configurar()
         Dim dedo As String = Nothing
         Using tela = TelaDigitais(dedo)
+            Ambiente.Chamar(tela, "dgvGRADE_CellDoubleClick", tela.dgvGRADE, New DataGridViewCellEventArgs(0, -1))
+            Assert.False(tela.pnlCAPTURA.Visible)
+
             tela.btnINCLUIR.PerformClick()
             For Each qualidade In {"60", "90", "70"}
                 Capturar(tela, dedo, "TPL-ANA", qualidade)
@@ -307,6 +334,7 @@ Public Class COMKP1510Testes
             tela.btnINCLUIR.PerformClick()
             Capturar(tela, dedo, "ANA", "80")
             Ambiente.Esperar(Function() tela.btnCAPTURAR.Enabled)
+            Dim primeiraLista = tela.pnlDIG_CAPS.Controls.Cast(Of Control).ToArray()
 
             Capturar(tela, dedo, "OUTRO", "80")
             Ambiente.Esperar(Function() Ambiente.Mensagens.Contains("Digital não é semelhante à última informada"))
@@ -314,6 +342,7 @@ Public Class COMKP1510Testes
             Ambiente.Esperar(Function() tela.btnCAPTURAR.Enabled)
 
             Assert.Equal(8, tela.pnlDIG_CAPS.Controls.Count)
+            Assert.All(primeiraLista, Sub(controle) Assert.True(controle.IsDisposed))
         End Using
     End Sub
 

@@ -262,7 +262,7 @@ Public Class COMKP1510IN
         Dim erroNumeroIdentificadorMaiorQue12 As Boolean
         Dim string_temp = New StringBuilder()
         ' This stays at -1 until an identifier clash is found. Failure lines are only collected
-        ' while it is not -1, and the collected text is shown only if it ends above zero.
+        ' while it is not -1, and the collected text is shown whenever there is any.
         Dim quantidadeFuncionarios = -1
 
         Dim funcionarios As List(Of Funcionario) = Nothing
@@ -332,10 +332,10 @@ Public Class COMKP1510IN
 
                     Dim sucesso As Boolean
 
-                    ' Any user already on the device with the same PIS is deleted first, whatever
-                    ' the operation. Include and change therefore become delete-then-create, and
-                    ' delete stops here.
-                    If funcionarioCadastrado IsNot Nothing AndAlso Not String.IsNullOrEmpty(funcionarioCadastrado.NumeroIdentificador) Then
+                    ' Any user already on the device with the same PIS is deleted: here for a
+                    ' delete, and for include and change only just before the user is written
+                    ' again, so a line that is not sent leaves that user on the device.
+                    If funcionarioCadastrado IsNot Nothing AndAlso Not String.IsNullOrEmpty(funcionarioCadastrado.NumeroIdentificador) AndAlso operacao = "Excluir" Then
                         sucesso = m_comunicacao.SSR_DeleteEnrollDataExt_BZ900(m_configuracoes.CodigoEquipamento, funcionarioCadastrado.NumeroIdentificador, 12)
                     End If
 
@@ -355,6 +355,9 @@ Public Class COMKP1510IN
                                 sucesso = False
                                 quantidadeFuncionarios += 1
                             Else
+                                If funcionarioCadastrado IsNot Nothing AndAlso Not String.IsNullOrEmpty(funcionarioCadastrado.NumeroIdentificador) Then
+                                    m_comunicacao.SSR_DeleteEnrollDataExt_BZ900(m_configuracoes.CodigoEquipamento, funcionarioCadastrado.NumeroIdentificador, 12)
+                                End If
                                 sucesso = m_comunicacao.SSR_SetUserInfoEx_BZ900(m_configuracoes.CodigoEquipamento, funcionario.NumeroIdentificador, TirarAcentos(funcionario.Nome), funcionario.Senha, funcionario.Privilegio, funcionario.Pis, "", funcionario.NumeroIdentificador)
                             End If
                         End If
@@ -385,7 +388,7 @@ Public Class COMKP1510IN
                 Mensagem("Alguns funcionários possuem Nº Identificador com mais de 12 caracteres e por isso não foram enviados.", MsgBoxStyle.Exclamation)
             End If
 
-            If quantidadeFuncionarios > 0 Then
+            If string_temp.Length > 0 Then
                 Mensagem(string_temp.ToString(), MsgBoxStyle.Exclamation)
             Else
                 Mensagem("Funcionários enviados com êxito", MsgBoxStyle.Information)
@@ -634,8 +637,8 @@ Public Class COMKP1510IN
 #Region "Apagar Biometria"
 
     ''' <summary>
-    ''' Only the database rows matching each finger number in Digitais are deleted; the device is
-    ''' not touched.
+    ''' Only the database rows of this clock's type matching each finger number in Digitais are
+    ''' deleted; the device is not touched.
     ''' </summary>
     Public Sub ApagaBiometrias(listaFuncionarios As List(Of Funcionario))
         Dim db As IDBConnection = New BancoDeDados().RetornaConexao()
@@ -655,6 +658,7 @@ Public Class COMKP1510IN
                     db.Inicia_Delete("funcionarios_digitais")
                     db.Insere_Where("funcionario_id", CInt(dTabela.Rows(0)("id")), TiposCampos.tInteiro, "=")
                     db.Insere_Where("dedo", digital.Dedo, TiposCampos.tInteiro, "=")
+                    db.Insere_Where("tipo_biometria", TIPO_BIOMETRIA_COMKP1510IN, TiposCampos.tInteiro, "=")
                     db.Atualiza()
                 Next
             End Using
@@ -695,10 +699,11 @@ Public Class COMKP1510IN
             HabilitarDispositivo(False)
 
             ' This is set only after every step has succeeded, so Desconectar does nothing after a
-            ' partial connection.
+            ' partial connection; the Catch drops that one.
             m_conectado = True
         Catch ex As Exception
             GravarErro(ex)
+            m_comunicacao.Disconnect()
             Return CriarRetornoErroComunicacao("Falha ao conectar com o equipamento")
         End Try
 
@@ -758,6 +763,7 @@ Public Class COMKP1510IN
             GravarErro(ex)
             retorno.Erro = True
             retorno.MensagemErro = m_traducao.TraduzPalavra("Houve um erro inesperado", False, False, "") & " " & m_traducao.TraduzPalavra("na comunicação", False, False, "") & ": " & ex.Message
+            Return retorno
         End Try
 
         Return CriarRetornoSucessoComunicacao()
@@ -872,6 +878,7 @@ Public Class COMKP1510IN
             GravarErro(ex)
             retorno.Erro = True
             retorno.MensagemErro = m_traducao.TraduzPalavra("Falha ao ler funcionários", False, False, "") & ": " & ex.Message
+            Return retorno
         End Try
 
         LogDebugSucesso("ReadAllUserID", "(sem parâmetros)")
@@ -892,7 +899,7 @@ Public Class COMKP1510IN
             Return False
         Catch ex As Exception
             GravarErro(ex)
-            Return False
+            Throw
         End Try
     End Function
 
@@ -976,6 +983,7 @@ Public Class COMKP1510IN
             GravarErro(ex)
             retorno.Erro = True
             retorno.MensagemErro = m_traducao.TraduzPalavra("Houve um erro inesperado", False, False, "") & " " & m_traducao.TraduzPalavra("nas digitais", False, False, "") & ": " & ex.Message
+            Return retorno
         End Try
 
         Return CriarRetornoSucessoComunicacao()

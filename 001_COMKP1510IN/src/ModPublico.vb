@@ -233,7 +233,7 @@ Module ModPublico
         Com(6) = "Ä"
         Com(7) = "Ç"
         Com(8) = "É"
-        Com(9) = "I"
+        Com(9) = "Í"
         Com(10) = "Ñ"
         Com(11) = "Ì"
         Com(12) = "Ó"
@@ -423,9 +423,8 @@ Module ModPublico
         ' A non-digit twelfth character makes this conversion throw instead of returning False.
         ddp3 = Mid(cei, 12, 1)
 
-        ' If the kept digit is 0 the expected value is 10, which no single digit matches, so the
-        ' check fails.
-        If ddp3 = 10 - ddp1 Then
+        ' If the kept digit is 0 the twelfth digit must be 0 too.
+        If ddp3 = (10 - ddp1) Mod 10 Then
             Return True
         Else
             Return False

@@ -61,9 +61,9 @@ Public Class frmENVIAR
 
         pnlCOMUNICACAO.Visible = True
         pnlCOMUNICACAO.BringToFront()
-        ' Disabled while the loop below pumps messages, so this link cannot start a second date
-        ' and time send.
-        lnkENVIAR_DATA_HORA.Enabled = False
+        ' The links are disabled while the loop below pumps messages, so no link can start a
+        ' second send.
+        SecPANEL1.Enabled = False
 
         ' A comunicação é executada dentro de uma thread para 
         ' não travar a tela e permitir cancelar a mesma.
@@ -88,7 +88,7 @@ Public Class frmENVIAR
         End While
 
         ' Restored only after the worker thread has ended.
-        lnkENVIAR_DATA_HORA.Enabled = True
+        SecPANEL1.Enabled = True
         pnlCOMUNICACAO.Visible = False
     End Sub
 
@@ -96,7 +96,7 @@ Public Class frmENVIAR
 
         pnlCOMUNICACAO.Visible = True
         pnlCOMUNICACAO.BringToFront()
-        lnkENVIAR_EMPRESA.Enabled = False
+        SecPANEL1.Enabled = False
 
         ' A comunicação é executada dentro de uma thread para 
         ' não travar a tela e permitir cancelar a mesma.
@@ -119,7 +119,7 @@ Public Class frmENVIAR
             Thread.Sleep(50)
         End While
 
-        lnkENVIAR_EMPRESA.Enabled = True
+        SecPANEL1.Enabled = True
         pnlCOMUNICACAO.Visible = False
 
     End Sub
@@ -128,7 +128,7 @@ Public Class frmENVIAR
 
         pnlCOMUNICACAO.Visible = True
         pnlCOMUNICACAO.BringToFront()
-        lnkENVIAR_FUNCIONARIOS.Enabled = False
+        SecPANEL1.Enabled = False
 
         ' A comunicação é executada dentro de uma thread para 
         ' não travar a tela e permitir cancelar a mesma.
@@ -144,7 +144,7 @@ Public Class frmENVIAR
             Thread.Sleep(50)
         End While
 
-        lnkENVIAR_FUNCIONARIOS.Enabled = True
+        SecPANEL1.Enabled = True
         pnlCOMUNICACAO.Visible = False
 
     End Sub

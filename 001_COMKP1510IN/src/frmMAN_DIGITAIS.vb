@@ -399,15 +399,16 @@ Public Class frmMAN_DIGITAIS
     Private Sub AtualizarGradeEquipamento()
 
         Dim retorno As RetornoComunicacao = Nothing
-        m_listaFuncionarios = New List(Of Funcionario)()
+        Dim listaFuncionarios As New List(Of Funcionario)()
 
         lblINFO.Text = m_traducao.TraduzPalavra("Listando biometrias", False, False, "")
         HabilitarBotoes(False)
         Application.DoEvents()
 
-        ' ReceberBiometrias fills m_listaFuncionarios, which was replaced just above. The delete
-        ' on the device later takes its entries from this list, so it reflects the last listing.
-        Dim dlgComunicacao As DelegateComunicacao = Sub() retorno = m_comunicacao.ReceberBiometrias(m_listaFuncionarios)
+        ' ReceberBiometrias fills a list of its own, which becomes m_listaFuncionarios only with
+        ' the grid it fills. The delete on the device takes its entries from that list, so it
+        ' matches the rows shown, even while a cancelled listing still runs.
+        Dim dlgComunicacao As DelegateComunicacao = Sub() retorno = m_comunicacao.ReceberBiometrias(listaFuncionarios)
 
         Dim ar As IAsyncResult = dlgComunicacao.BeginInvoke(Sub(resultado) dlgComunicacao.EndInvoke(resultado), Nothing)
         While Not ar.IsCompleted And Not m_cancelou
@@ -421,6 +422,7 @@ Public Class frmMAN_DIGITAIS
             If retorno.Erro Then
                 Call ModPublico.Mensagem(retorno.MensagemErro, MsgBoxStyle.Critical)
             Else
+                m_listaFuncionarios = listaFuncionarios
                 PreencherGradeEquipamento()
             End If
         End If

@@ -22,12 +22,10 @@ Public Class frmRECEBER
         pnlCOMUNICACAO.Visible = True
         pnlCOMUNICACAO.BringToFront()
 
-        ' Set before the thread starts so a Cancel click never finds Nothing; the thread then
-        ' replaces it.
+        ' Set before the thread starts, so a Cancel click reaches the instance the thread uses.
         m_comunicacao = New COMKP1510IN
 
         Dim thread As New Threading.Thread(Sub()
-                                                m_comunicacao = New COMKP1510IN
                                                 Dim retorno As COMKP1510IN.RetornoComunicacao = m_comunicacao.ReceberMarcacoes()
                                                 If retorno.Erro Then
                                                     MsgBox(retorno.MensagemErro, MsgBoxStyle.Information, "KP1510-IN")
@@ -49,6 +47,8 @@ Public Class frmRECEBER
     End Sub
 
     Private Sub frmRECEBER_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        ' Only the first activation receives; the window is activated again while it runs.
+        RemoveHandler Me.Activated, AddressOf frmRECEBER_Activated
         ReceberMarcacoes()
     End Sub
 End Class

@@ -185,6 +185,7 @@ Public Class ComunicacaoKP1510
             Configs.Gateway = Runtime.InteropServices.Marshal.PtrToStringAnsi(buffer)
 
         Catch ex As Exception
+            Runtime.InteropServices.Marshal.FreeHGlobal(buffer)
             Return ResultadoComunicacao.ErroDesconhecido
         End Try
 

@@ -57,7 +57,7 @@ Public Class frmENVIAR
         End If
 
         ' In file mode only the employee link stays usable. FazerEnvioFuncionarios leaves the
-        ' links' state alone in this mode.
+        ' other links' state alone in this mode.
         If ArquivoTexto Then
             lnkDATA_HORA.Enabled = False
             lnkEMPRESA.Enabled = False
@@ -185,17 +185,7 @@ Public Class frmENVIAR
                                             linha = "Excluir"
                                     End Select
                                     If resComu = COMKP1510.ComunicacaoKP1510.ResultadoComunicacao.FalhaExecutarComando Then
-                                        ' A command failure on an exclusion is reported as
-                                        ' success. The method then returns immediately, skipping
-                                        ' the remaining lines and the summary, though Finally
-                                        ' still runs.
-                                        If tipoAcao = ComunicacaoKP1510.TipoAcaoCadastroFuncionario.Excluir Then
-                                            Mensagem("Funcionários enviados com êxito", MsgBoxStyle.Information)
-                                            Exit Sub
-                                        Else
-                                            TextoErrosFuncionario.AppendLine(String.Format("Não foi possível {0} o funcionário '{1}'. Verifique se ele já está cadastrado no REP.", linha, nome))
-                                        End If
-
+                                        TextoErrosFuncionario.AppendLine(String.Format("Não foi possível {0} o funcionário '{1}'. Verifique se ele já está cadastrado no REP.", linha, nome))
                                     Else
                                         TextoErrosFuncionario.AppendLine(String.Format("Não foi possível {0} o funcionário '{1}'. Verifique se seus dados estão corretos.", linha, nome))
                                     End If
@@ -260,6 +250,7 @@ Public Class frmENVIAR
         End If
     End Sub
     Private Sub FazerEnvioFuncionarios()
+        lnkFUNCIONARIOS.Enabled = False
         If Not ArquivoTexto Then
             HabilitaLinks(False)
         End If
@@ -276,6 +267,7 @@ Public Class frmENVIAR
         If Not ArquivoTexto Then
             HabilitaLinks(True)
         End If
+        lnkFUNCIONARIOS.Enabled = True
         pnlCOMUNICANDO.Visible = False
     End Sub
 

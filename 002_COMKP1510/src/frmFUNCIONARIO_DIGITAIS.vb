@@ -89,6 +89,11 @@ Public Class frmFUNCIONARIO_DIGITAIS
     End Sub
 
     Private Sub dgvGRADE_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvGRADE.CellDoubleClick
+        If dgvGRADE.CurrentRow Is Nothing Then
+            Call Beep()
+            Exit Sub
+        End If
+
         AbrirTelaCaptura(BuscarDedoSelecionado)
     End Sub
 
@@ -518,6 +523,11 @@ Public Class frmFUNCIONARIO_DIGITAIS
 
 
     Private Sub AtualizarListaDigitaisCapturadas()
+        ' The controls of the previous list, with each quality label's bold font, are released.
+        For Each controle As Control In pnlDIG_CAPS.Controls.Cast(Of Control).ToArray()
+            If controle.Font IsNot pnlDIG_CAPS.Font Then controle.Font.Dispose()
+            controle.Dispose()
+        Next
         pnlDIG_CAPS.Controls.Clear()
 
         For indice As Integer = 0 To _listaDigitaisCapturadas.Count - 1
@@ -573,6 +583,11 @@ Public Class frmFUNCIONARIO_DIGITAIS
         lblQUALIDADE.Text = "0"
         _listaDigitaisCapturadas.Clear()
 
+        ' The controls of the previous list, with each quality label's bold font, are released.
+        For Each controle As Control In pnlDIG_CAPS.Controls.Cast(Of Control).ToArray()
+            If controle.Font IsNot pnlDIG_CAPS.Font Then controle.Font.Dispose()
+            controle.Dispose()
+        Next
         pnlDIG_CAPS.Controls.Clear()
     End Sub
 

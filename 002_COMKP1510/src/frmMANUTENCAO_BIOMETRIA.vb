@@ -212,11 +212,11 @@ Public Class frmMANUTENCAO_BIOMETRIA
         Dim conexao = bd.RetornaConexao
 
         For Each linha As DataGridViewRow In dgvDIGITAIS_SISTEMA.SelectedRows
-            ' The delete filters only by funcionario_id, so every stored template of that employee
-            ' is removed. This includes fingers that were not selected and codes not starting with
-            ' KP.
+            ' Only the selected row's template is removed; the employee's other fingers and codes
+            ' not starting with KP stay.
             conexao.Inicia_Delete("funcionarios_digitais")
             conexao.Insere_Where("funcionario_id", CInt(linha.Cells("funcionario_id").Value), TiposCampos.tcInteiro, "=")
+            conexao.Insere_Where("template_codigo", linha.Cells("template_codigo").Value.ToString)
             conexao.Atualiza()
 
             ' Checked after the delete, so the current row is already gone when cancelling.

@@ -245,6 +245,7 @@ Public Class frmRECEBER
         Try
             Dim linha() As String
             Dim ultimoNSR As Integer = 0
+            Dim maiorNSR As Integer = 0
 
             Integer.TryParse(RetornaValorConfig("UltimoNSR"), ultimoNSR)
 
@@ -283,6 +284,7 @@ Public Class frmRECEBER
                                 ' characters.
                                 hor = linha(2).Substring(0, 5).Replace(":", "")
                                 res = linha(3)
+                                maiorNSR = Math.Max(maiorNSR, CType(res, Integer))
 
                                 Using sw As New StreamWriter(AppPath & "registros.txt", True, System.Text.Encoding.Default)
                                     sw.WriteLine(res.ToString & "3" & dta.ToString & hor.ToString & pis.ToString)
@@ -298,12 +300,12 @@ Public Class frmRECEBER
 
             Next
 
-            ' res keeps the number of the last appended line in read order. If nothing was
-            ' appended it stays empty and the stored number is left as it was.
+            ' The highest number appended is stored, whatever the order of the files and lines. If
+            ' nothing was appended res stays empty and the stored number is left as it was.
             If res <> "" Then
 
                 'Se nao tem "No Record" = True
-                SalvaValorConfig("UltimoNSR", TiraZerosEsquerda(res.ToString))
+                SalvaValorConfig("UltimoNSR", maiorNSR.ToString)
 
             End If
 

@@ -214,6 +214,9 @@ Module modPRINCIPAL
         Comacento(7) = "Ç"
 
         Comacento(8) = "É"
+        Comacento(9) = "Ê"
+        Comacento(10) = "Ë"
+        Comacento(11) = "Í"
 
         Comacento(12) = "Ó"
         Comacento(13) = "Ô"
