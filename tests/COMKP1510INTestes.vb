@@ -122,7 +122,7 @@ Public Class COMKP1510INTestes
                             {Ambiente.LinhaFuncionario("3", "Sem Pis", "", "I"),
                              Ambiente.LinhaFuncionario("9", "Velho", "555", "A"),
                              Ambiente.LinhaFuncionario("9", "Maria", "222", "I")}.Concat(
-                            Enumerable.Range(1, 5).Select(Function(i) Ambiente.LinhaFuncionario("9", "Outra " & i, "70" & i, "I"))).ToArray())
+                            Enumerable.Range(1, 10).Select(Function(i) Ambiente.LinhaFuncionario("9", "Outra " & i, "70" & i, "I"))).ToArray())
 
         Call New COMKP1510IN.COMKP1510IN().EnviarFuncionarios()
 
@@ -130,7 +130,7 @@ Public Class COMKP1510INTestes
         Dim log = m_ambiente.Ler("log.txt")
         Assert.Contains("Alguns funcionários não possuem PIS e por isso não foram enviados.", log)
         Assert.Contains("Não foi possível Incluir o funcionário 'Maria'. Verifique se seus dados estão corretos.", log)
-        Assert.Contains("Existem mais funcionários que não puderam ser enviados", log)
+        Assert.EndsWith("Existem mais funcionários que não puderam ser enviados, porém, só serão exibidos os 10 primeiros.", log.TrimEnd())
         Assert.DoesNotContain("Funcionários enviados com êxito", log)
     End Sub
 

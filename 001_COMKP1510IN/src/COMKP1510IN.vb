@@ -348,12 +348,13 @@ Public Class COMKP1510IN
                             Continue While
                         Else
                             ' An identifier already used on the device by a different PIS is not
-                            ' sent. Such a clash starts or extends the failure count.
+                            ' sent. The first such clash starts the failure count, so a list cut
+                            ' short after ten failures stays cut.
                             Dim funcionarioCadastradoComNumeroIdentificador = funcionarios.FirstOrDefault(Function(r) r.NumeroIdentificador = funcionario.NumeroIdentificador AndAlso r.Pis <> funcionario.Pis)
 
                             If funcionarioCadastradoComNumeroIdentificador IsNot Nothing Then
                                 sucesso = False
-                                quantidadeFuncionarios += 1
+                                If string_temp.Length = 0 Then quantidadeFuncionarios += 1
                             Else
                                 If funcionarioCadastrado IsNot Nothing AndAlso Not String.IsNullOrEmpty(funcionarioCadastrado.NumeroIdentificador) Then
                                     m_comunicacao.SSR_DeleteEnrollDataExt_BZ900(m_configuracoes.CodigoEquipamento, funcionarioCadastrado.NumeroIdentificador, 12)
