@@ -197,6 +197,21 @@ Public Class COMKP1510Testes
     End Sub
 
     <Fact>
+    Public Sub RegistrosGravamOUltimoNsrQueOCfgAindaNaoTem()
+        Configurar()
+        m_ambiente.Escrever("000000001.cfg", File.ReadAllLines(Path.Combine(m_ambiente.Pasta, "000000001.cfg")).Where(Function(l) Not l.StartsWith("UltimoNSR")).ToArray())
+        Dim arquivo = Path.Combine(m_ambiente.Pasta, "Registros.txt")
+        File.WriteAllLines(arquivo, {"12345678901" & vbTab & "14.12.2026" & vbTab & "08:00:00" & vbTab & "000000003"})
+        Dim tela As New frmRECEBER()
+        Ambiente.Atribuir(tela, "caminhoArquivo", arquivo)
+
+        Ambiente.Chamar(tela, "ReceberArquivoTexto")
+
+        Assert.True(modPRINCIPAL.CarregaConfigs())
+        Assert.Equal("3", modPRINCIPAL.UltimoNSRLido)
+    End Sub
+
+    <Fact>
     Public Sub DigitaisEnviadasSoParaQuemORelogioTem()
         Configurar()
         Relogio("empregados.txt", "12345678901|Ana||1||0")

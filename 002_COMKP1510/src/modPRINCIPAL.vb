@@ -313,6 +313,8 @@ Module modPRINCIPAL
         Dim linha As String
         Dim posSeparador As Integer
         Dim nomeArquivoConfig As String = RetornaNomeArquivoConfigs()
+        Dim nomeInformado As String = NomeConfig
+        Dim encontrado As Boolean = False
 
         NomeConfig = NomeConfig.ToLower
 
@@ -324,13 +326,19 @@ Module modPRINCIPAL
                 If posSeparador > -1 Then
                     If linha.Substring(0, posSeparador).ToLower.Equals(NomeConfig) Then
                         sbValores.AppendLine(String.Format("{0}={1}", linha.Substring(0, posSeparador), ValorConfig))
+                        encontrado = True
                     Else
                         sbValores.AppendLine(linha)
                     End If
+                Else
+                    sbValores.AppendLine(linha)
                 End If
             End While
             arquivoConfig.Close()
         End Using
+
+        ' A name the file does not hold yet is added at its end.
+        If Not encontrado Then sbValores.AppendLine(String.Format("{0}={1}", nomeInformado, ValorConfig))
 
         'salvo os valores de volta
         Using arquivoConfig As New System.IO.StreamWriter(nomeArquivoConfig, False, System.Text.Encoding.Default)
