@@ -583,12 +583,7 @@ Public Class frmFUNCIONARIO_DIGITAIS
         lblQUALIDADE.Text = "0"
         _listaDigitaisCapturadas.Clear()
 
-        ' The controls of the previous list, with each quality label's bold font, are released.
-        For Each controle As Control In pnlDIG_CAPS.Controls.Cast(Of Control).ToArray()
-            If controle.Font IsNot pnlDIG_CAPS.Font Then controle.Font.Dispose()
-            controle.Dispose()
-        Next
-        pnlDIG_CAPS.Controls.Clear()
+        AtualizarListaDigitaisCapturadas()
     End Sub
 
 #End Region
