@@ -171,7 +171,7 @@ Public Class COMKP1510IN
             For Each tipo As TipoStatus In [Enum].GetValues(GetType(TipoStatus))
                 Dim linha = tabela.NewRow()
 
-                If tipo = TipoStatus.VersaoFirmare Then
+                If tipo = TipoStatus.VersaoFirmware Then
                     Dim versao = String.Empty
                     m_comunicacao.GetFirmwareVersion(m_configuracoes.CodigoEquipamento, versao)
 
@@ -260,7 +260,7 @@ Public Class COMKP1510IN
         Dim erroSalvar As Boolean
         Dim erroComNumeroIdentificador As Boolean
         Dim erroNumeroIdentificadorMaiorQue12 As Boolean
-        Dim string_temp = New StringBuilder()
+        Dim mensagemFalhas = New StringBuilder()
         ' This stays at -1 until an identifier clash is found. Failure lines are only collected
         ' while it is not -1, and the collected text is shown whenever there is any.
         Dim quantidadeFuncionarios = -1
@@ -291,7 +291,7 @@ Public Class COMKP1510IN
                     ' kept whole.
                     funcionario.Pis = linhaFuncionario.Substring(74, 20).Trim().PadLeft(12, "0"c)
                     funcionario.Senha = TirarZerosAEsquerda(linhaFuncionario.Substring(96, 6))
-                    funcionario.Privilegio = TipoPrivilegio.CommomUser
+                    funcionario.Privilegio = TipoPrivilegio.CommonUser
                     funcionario.NumeroIdentificador = linhaFuncionario.Substring(0, 20).TrimStart("0"c)
 
                     ' The PIS is already padded here, so a blank one is all zeros.
@@ -354,7 +354,7 @@ Public Class COMKP1510IN
 
                             If funcionarioCadastradoComNumeroIdentificador IsNot Nothing Then
                                 sucesso = False
-                                If string_temp.Length = 0 Then quantidadeFuncionarios += 1
+                                If mensagemFalhas.Length = 0 Then quantidadeFuncionarios += 1
                             Else
                                 If funcionarioCadastrado IsNot Nothing AndAlso Not String.IsNullOrEmpty(funcionarioCadastrado.NumeroIdentificador) Then
                                     m_comunicacao.SSR_DeleteEnrollDataExt_BZ900(m_configuracoes.CodigoEquipamento, funcionarioCadastrado.NumeroIdentificador, 12)
@@ -367,11 +367,11 @@ Public Class COMKP1510IN
                     If sucesso Then
                         listaEnviado.Add(funcionario.Pis)
                     ElseIf quantidadeFuncionarios > QUANTIDADE_DE_DEDOS Then
-                        string_temp.AppendLine()
-                        string_temp.Append("Existem mais funcionários que não puderam ser enviados, porém, só serão exibidos os 10 primeiros.")
+                        mensagemFalhas.AppendLine()
+                        mensagemFalhas.Append("Existem mais funcionários que não puderam ser enviados, porém, só serão exibidos os 10 primeiros.")
                         quantidadeFuncionarios = -1
                     ElseIf quantidadeFuncionarios <> -1 Then
-                        string_temp.AppendLine($"Não foi possível {operacao} o funcionário '{funcionario.Nome}'. Verifique se seus dados estão corretos.")
+                        mensagemFalhas.AppendLine($"Não foi possível {operacao} o funcionário '{funcionario.Nome}'. Verifique se seus dados estão corretos.")
                         quantidadeFuncionarios += 1
                     End If
                 End While
@@ -389,8 +389,8 @@ Public Class COMKP1510IN
                 Mensagem("Alguns funcionários possuem Nº Identificador com mais de 12 caracteres e por isso não foram enviados.", MsgBoxStyle.Exclamation)
             End If
 
-            If string_temp.Length > 0 Then
-                Mensagem(string_temp.ToString(), MsgBoxStyle.Exclamation)
+            If mensagemFalhas.Length > 0 Then
+                Mensagem(mensagemFalhas.ToString(), MsgBoxStyle.Exclamation)
             Else
                 Mensagem("Funcionários enviados com êxito", MsgBoxStyle.Information)
             End If
@@ -657,7 +657,7 @@ Public Class COMKP1510IN
 
                 For Each digital As Digital In funcionario.Digitais
                     db.Inicia_Delete("funcionarios_digitais")
-                    db.Insere_Where("funcionario_id", CInt(dTabela.Rows(0)("id")), TiposCampos.tInteiro, "=")
+                    db.Insere_Where("funcionario_id", codigoFuncionario, TiposCampos.tInteiro, "=")
                     db.Insere_Where("dedo", digital.Dedo, TiposCampos.tInteiro, "=")
                     db.Insere_Where("tipo_biometria", TIPO_BIOMETRIA_COMKP1510IN, TiposCampos.tInteiro, "=")
                     db.Atualiza()
@@ -995,8 +995,6 @@ Public Class COMKP1510IN
     ''' this employee are not sent.
     ''' </summary>
     Private Function EnviarBiometriasFuncionario(funcionario As Funcionario) As Boolean
-        Dim digitaisErro = New List(Of Digital)()
-
         For Each digital In funcionario.Digitais
             If Not m_comunicacao.SetUserTmpExStr_BZ900(m_configuracoes.CodigoEquipamento, funcionario.NumeroIdentificador, digital.Dedo, digital.Flag, digital.Template) Then
                 LogDebugFalha("SetUserTmpExStr_BZ900", m_comunicacao)

@@ -78,7 +78,7 @@ Module ModPublico
         ' valorEnum must be a declared member: an undefined or combined value names no field, so
         ' GetField returns Nothing and the next line fails.
         Dim fi As FieldInfo = t.GetField(valorEnum.ToString())
-        Dim attributes() As Object = (From custom In fi.GetCustomAttributes(GetType(DescriptionAttribute), False) Select custom).ToArray()
+        Dim attributes() As Object = fi.GetCustomAttributes(GetType(DescriptionAttribute), False)
 
 
         ' Without a Description attribute the result is an empty string, not the member name.
@@ -99,7 +99,7 @@ Module ModPublico
         Altura = pai.Height
         ' The 34-pixel allowance applies only when pai's direct base type is Form; a plain Form or
         ' a deeper subclass keeps its full height.
-        If CType(pai.GetType.BaseType, Object) Is GetType(Form) Then Altura = Altura - 34
+        If pai.GetType.BaseType Is GetType(Form) Then Altura = Altura - 34
         Try
             With controle
                 ' Integer halves: pai 400 wide and controle 100 wide give X = 150. Any failure is

@@ -4,7 +4,7 @@ Imports System
 ''' Codes 0 to 3 are contiguous and 14 stands apart, so don't renumber.
 ''' </summary>
 Public Enum TipoPrivilegio
-    CommomUser = 0
+    CommonUser = 0
     Enroller = 1
     Administrator = 2
     SuperAdministrator = 3

@@ -6,7 +6,7 @@ Imports System.ComponentModel
 ''' labels.
 ''' </summary>
 Public Enum TipoStatus
-    <Description("Versão do Firmware")> VersaoFirmare = 0
+    <Description("Versão do Firmware")> VersaoFirmware = 0
     <Description("No. de Usuários cadastrados")> NumeroUsuarios = 2
     <Description("No. de Digitais cadastradas")> NumeroDigitais = 3
     <Description("No. de Usuários administradores")> NumeroDeAdministradores = 1
