@@ -3,7 +3,7 @@ Public Class frmCONFIGURACOES
 
 #Region "Atributos"
 
-    Private m_configuracoes As COMKP1510IN
+    Private m_comunicacao As COMKP1510IN
 
 #End Region
 
@@ -43,7 +43,7 @@ Public Class frmCONFIGURACOES
                 .UltimoNsr = txtULTIMO_NSR.Text
             End With
 
-            Return m_configuracoes.SalvarArquivoConfiguracao(dadosConfiguracoes)
+            Return m_comunicacao.SalvarArquivoConfiguracao(dadosConfiguracoes)
         End If
 
         Return False
@@ -56,16 +56,16 @@ Public Class frmCONFIGURACOES
     Private Sub frmCONFIGURACOES_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
 
         ModPublico.CentralizaObjeto(pnlCOMUNICACAO, Me)
-        m_configuracoes = New COMKP1510IN
+        m_comunicacao = New COMKP1510IN
         Dim fvi As FileVersionInfo = FileVersionInfo.GetVersionInfo(My.Application.Info.DirectoryPath & "\zkemkeeper.dll")
         Dim version As String = fvi.FileVersion
         lblVERSAO.Text = String.Format(lblVERSAO.Text, version.Replace(" ", "").Split(","c))
 
-        Dim dadosConfiguracaoes As COMKP1510IN.DadosConfiguracoes = Nothing
+        Dim dadosConfiguracoes As COMKP1510IN.DadosConfiguracoes = Nothing
 
-        If m_configuracoes.LerArquivoConfiguracao(dadosConfiguracaoes) = True Then
+        If m_comunicacao.LerArquivoConfiguracao(dadosConfiguracoes) = True Then
 
-            With dadosConfiguracaoes
+            With dadosConfiguracoes
                 txtENDERECO_IP.Text = .EnderecoIp
                 txtPORTA.Text = .Porta.ToString()
                 txtCHAVE_COMUNICACAO.Text = .ChaveDeComunicacao
@@ -87,14 +87,13 @@ Public Class frmCONFIGURACOES
             pnlCOMUNICACAO.Visible = True
             pnlCOMUNICACAO.BringToFront()
 
-            dgvGRADE.DataSource = Nothing 'KEMKEEPER não permite que os cursores estejam abertos ao mesmo tempo.
+            dgvGRADE.DataSource = Nothing 'ZKEMKEEPER não permite que os cursores estejam abertos ao mesmo tempo.
             ' DoEvents in the wait loop below still handles clicks, so the link is disabled to
             ' stop a second query from starting while one is running.
             lnkLISTAR_STATUS.Enabled = False
 
-            Dim ThreadHora As Thread = New Thread(New System.Threading.ThreadStart(Sub()
-                                                                                       Dim Dados As New DataTable
-                                                                                       Dados = m_configuracoes.ReceberStatusDoEquipamento()
+            Dim threadStatus As Thread = New Thread(New System.Threading.ThreadStart(Sub()
+                                                                                       Dim Dados As DataTable = m_comunicacao.ReceberStatusDoEquipamento()
 
                                                                                        Me.Invoke(Sub()
                                                                                                      dgvGRADE.DataSource = Dados
@@ -110,11 +109,11 @@ Public Class frmCONFIGURACOES
                                                                                            ModPublico.Mensagem("Houve um erro na comunicação.", MsgBoxStyle.Critical)
                                                                                        End If
                                                                                    End Sub))
-            ThreadHora.Start()
+            threadStatus.Start()
             ' The UI thread waits here but keeps pumping messages, because the worker's Me.Invoke
             ' needs the UI thread to run the grid update; a plain Join would leave both threads
             ' waiting on each other.
-            While (ThreadHora.IsAlive)
+            While (threadStatus.IsAlive)
 
                 Application.DoEvents()
                 Thread.Sleep(50)

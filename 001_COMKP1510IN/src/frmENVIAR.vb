@@ -51,7 +51,7 @@ Public Class frmENVIAR
 
     End Sub
 
-    Private Sub lnkEMPRESA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkENVIAR_EMPRESA.LinkClicked
+    Private Sub lnkENVIAR_EMPRESA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkENVIAR_EMPRESA.LinkClicked
 
         EnviarEmpresa()
 

@@ -10,14 +10,13 @@ Public Class frmMAN_DIGITAIS
     Private Delegate Sub DelegateComunicacao()
 
     Private m_traducao As New Secullum.Traducao.Traducao()
-    Private m_dadosEquipamento As New DadosConfiguracoes()
     Private m_listaFuncionarios As List(Of Funcionario)
     Private m_comunicacao As COMKP1510IN
     Private m_cancelou As Boolean
 
 #Region "Formulário"
 
-    Private Sub frmMANUTENCAO_DIGITAIS_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+    Private Sub frmMAN_DIGITAIS_Load(sender As Object, e As System.EventArgs) Handles Me.Load
 
         m_traducao.TraduzTela(Me, Nothing, False, False)
         m_comunicacao = New COMKP1510IN()
@@ -32,7 +31,7 @@ Public Class frmMAN_DIGITAIS
     ''' The panel is visible from HabilitarBotoes(False) until HabilitarBotoes(True), so the form
     ''' cannot close while an operation is in progress.
     ''' </summary>
-    Private Sub frmMANUTENCAO_DIGITAIS_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMAN_DIGITAIS_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If pnlCOMUNICANDO.Visible Then
             e.Cancel = True
         End If
@@ -233,7 +232,7 @@ Public Class frmMAN_DIGITAIS
         AtualizarGradeEquipamento()
     End Sub
 
-    Private Sub btnAPAGAR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAPAGAR_EQUIP.Click
+    Private Sub btnAPAGAR_EQUIP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAPAGAR_EQUIP.Click
 
         If dgvDIGITAIS_EQUIPAMENTO.Rows.Count = 0 Then
             Exit Sub
@@ -369,9 +368,7 @@ Public Class frmMAN_DIGITAIS
         ' The bound grid shows DefaultView, so rows appear in name order.
         tabela.DefaultView.Sort = "Nome asc"
 
-        Dim grade As DataGridView = dgvDIGITAIS_SISTEMA
-
-        With grade
+        With dgvDIGITAIS_SISTEMA
             .DataSource = tabela
             .Columns("NumeroIdentificador").HeaderText = m_traducao.TraduzPalavra("Nº Identificador", False, False, "")
             .Columns("NumeroIdentificador").Width = 120
@@ -466,9 +463,7 @@ Public Class frmMAN_DIGITAIS
                 Next
             Next
 
-            Dim grade As DataGridView = dgvDIGITAIS_EQUIPAMENTO
-
-            With grade
+            With dgvDIGITAIS_EQUIPAMENTO
                 .DataSource = tabela
                 .Columns("NumeroIdentificador").HeaderText = m_traducao.TraduzPalavra("Nº Identificador", False, False, "")
                 .Columns("NumeroIdentificador").Width = 120
@@ -509,7 +504,7 @@ Public Class frmMAN_DIGITAIS
 
             Dim NumeroIdentificador As String = .Rows(linha).Cells("NumeroIdentificador").Value.ToString()
 
-            If NumeroIdentificador.ToString().Length = 0 Then
+            If NumeroIdentificador.Length = 0 Then
                 Exit Sub
             End If
 
