@@ -273,9 +273,9 @@ Public Class ComunicacaoKP1510
                             ' The last "|" field is padded on the left with zeros to 12 characters
                             ' and appended after the other fields, which are joined with no
                             ' separator. For example, "12345" becomes "000000012345".
-                            Dim digitoVerificador As String = linhaRegistro(linhaRegistro.Length - 1).Trim.PadLeft(12, "0"c)
+                            Dim pis As String = linhaRegistro(linhaRegistro.Length - 1).Trim.PadLeft(12, "0"c)
                             Array.Resize(linhaRegistro, linhaRegistro.Length - 1)
-                            StringAFD.AppendLine(String.Format("{0}{1}", String.Join("", linhaRegistro), digitoVerificador))
+                            StringAFD.AppendLine(String.Format("{0}{1}", String.Join("", linhaRegistro), pis))
                             ' After the loop this holds the first field of the last line read. A
                             ' non-numeric value makes CInt throw, and the call returns
                             ' ErroDesconhecido with StringAFD already partly filled.

@@ -184,7 +184,7 @@ Public Class frmENVIAR
                                         Case ComunicacaoKP1510.TipoAcaoCadastroFuncionario.Excluir
                                             linha = "Excluir"
                                     End Select
-                                    If resComu = COMKP1510.ComunicacaoKP1510.ResultadoComunicacao.FalhaExecutarComando Then
+                                    If resComu = ComunicacaoKP1510.ResultadoComunicacao.FalhaExecutarComando Then
                                         TextoErrosFuncionario.AppendLine(String.Format("Não foi possível {0} o funcionário '{1}'. Verifique se ele já está cadastrado no REP.", linha, nome))
                                     Else
                                         TextoErrosFuncionario.AppendLine(String.Format("Não foi possível {0} o funcionário '{1}'. Verifique se seus dados estão corretos.", linha, nome))
@@ -209,8 +209,8 @@ Public Class frmENVIAR
 
             ' resComu holds only the result of the last line processed.
             If resComu = ComunicacaoKP1510.ResultadoComunicacao.OK Or
-                resComu = COMKP1510.ComunicacaoKP1510.ResultadoComunicacao.FalhaExecutarComando Or
-                resComu = COMKP1510.ComunicacaoKP1510.ResultadoComunicacao.ParametrosInvalidos Then
+                resComu = ComunicacaoKP1510.ResultadoComunicacao.FalhaExecutarComando Or
+                resComu = ComunicacaoKP1510.ResultadoComunicacao.ParametrosInvalidos Then
                 If pisVazio Then
                     Mensagem("Alguns funcionários não possuem PIS e por isso não foram enviados", MsgBoxStyle.Exclamation)
                 End If
@@ -276,11 +276,11 @@ Public Class frmENVIAR
             Dim Comunicacao As New ComunicacaoKP1510(IP, ChaveComu, PortaTCP)
 
             Dim resComu As ComunicacaoKP1510.ResultadoComunicacao
-            Dim CPF As String
-            Dim CNPJ As String
+            Dim CEI As String
+            Dim CNPJouCPF As String
             Dim Nome As String
             Dim Fisica As Boolean
-            Dim Razao As String
+            Dim Endereco As String
 
 
             ' Only the first line of emp_sai.txt is read. It must be at least 436 characters long,
@@ -288,8 +288,8 @@ Public Class frmENVIAR
             Using arquivoLeitura As New System.IO.StreamReader(AppPath & "emp_sai.txt", System.Text.Encoding.Default)
                 Dim linha As String = arquivoLeitura.ReadLine
                 Nome = linha.Substring(286, 150).Trim
-                CNPJ = linha.Substring(1, 14).Trim
-                CPF = TiraZerosEsquerda(linha.Substring(271, 12).Trim)
+                CNPJouCPF = linha.Substring(1, 14).Trim
+                CEI = TiraZerosEsquerda(linha.Substring(271, 12).Trim)
 
                 ' A "1" in column 0 marks a natural person. Anything else is treated as a company.
                 If linha.Substring(0, 1) = "1" Then
@@ -298,12 +298,12 @@ Public Class frmENVIAR
                     Fisica = False
                 End If
 
-                Razao = linha.Substring(71, 100).Trim
+                Endereco = linha.Substring(71, 100).Trim
 
                 arquivoLeitura.Close()
             End Using
 
-            resComu = Comunicacao.EnviarEmpresa(Nome, Fisica, CNPJ, CPF, Razao)
+            resComu = Comunicacao.EnviarEmpresa(Nome, Fisica, CNPJouCPF, CEI, Endereco)
 
             If resComu = ComunicacaoKP1510.ResultadoComunicacao.OK Then
                 Mensagem("Empresa enviada com êxito", MsgBoxStyle.Information)

@@ -420,15 +420,15 @@ Public Class frmFUNCIONARIO_DIGITAIS
 
     Private Sub ExtrairDigitalCapturada()
         Dim dig As New Digital
-        Dim templateByte As New Object
+        Dim imagemBytes As New Object
 
-        AxZKFPEngX1.GetFingerImage(templateByte)
+        AxZKFPEngX1.GetFingerImage(imagemBytes)
 
         ' The stream is left open because an Image created by FromStream needs its stream for as
         ' long as the image is used.
-        Dim str As New System.IO.MemoryStream(CType(templateByte, Byte()))
+        Dim imagemStream As New System.IO.MemoryStream(CType(imagemBytes, Byte()))
 
-        dig.Imagem = Image.FromStream(str)
+        dig.Imagem = Image.FromStream(imagemStream)
         dig.TemplateCodigo = MontarTemplateCodigo()
         dig.Template = AxZKFPEngX1.GetTemplateAsString()
         dig.Qualidade = AxZKFPEngX1.LastQuality
@@ -531,8 +531,8 @@ Public Class frmFUNCIONARIO_DIGITAIS
         pnlDIG_CAPS.Controls.Clear()
 
         For indice As Integer = 0 To _listaDigitaisCapturadas.Count - 1
-            Dim lblQuali As New Label
-            With lblQuali
+            Dim lblTitulo As New Label
+            With lblTitulo
                 .AutoSize = True
                 ' Each capture gets a 151-pixel slot. The third capture (indice 2) puts its title
                 ' at y=308, its picture at y=324 and its quality at y=427. The panel is 320 high
@@ -541,7 +541,7 @@ Public Class frmFUNCIONARIO_DIGITAIS
                 .Text = "Biometria " & (indice + 1).ToString
             End With
 
-            pnlDIG_CAPS.Controls.Add(lblQuali)
+            pnlDIG_CAPS.Controls.Add(lblTitulo)
 
             Dim pic As New PictureBox
             With pic

@@ -49,14 +49,13 @@ Public Class frmMANUTENCAO_BIOMETRIA
 
     End Sub
 
-    Private Sub btnAPAGAR_Click(sender As Object, e As EventArgs) Handles btnAPAGAR_EQUIP.Click
+    Private Sub btnAPAGAR_EQUIP_Click(sender As Object, e As EventArgs) Handles btnAPAGAR_EQUIP.Click
         Dim resultado As ComunicacaoKP1510.ResultadoComunicacao
         If dgvDIGITAIS_EQUIPAMENTO.SelectedRows.Count = 0 Then Exit Sub
 
         If MsgBox("Deseja apagar as digitais selecionadas?", vbQuestion + vbYesNo) <> vbYes Then Exit Sub
 
         Dim listaFuncionariosParaApagar As New List(Of String)
-        Dim grid As DataTable = dgvDIGITAIS_EQUIPAMENTO.DataSource
 
         btnCANCELAR_COMU.Visible = True
         lblINFO.Text = "Apagando biometrias"

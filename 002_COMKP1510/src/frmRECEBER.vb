@@ -91,21 +91,21 @@ Public Class frmRECEBER
             Dim ultimoNSR As Integer = 0
             Dim novoUltimoNSR As Integer = 0
 
-            Dim result As New Text.StringBuilder
+            Dim registros As New Text.StringBuilder
 
             Integer.TryParse(RetornaValorConfig("UltimoNSR"), ultimoNSR)
             ' The request starts after the stored record number. For example, a stored 120 asks
             ' from 121, and a missing or unreadable value asks from 1.
             ultimoNSR += 1
 
-            resultado = oComu.ReceberRegistros(ultimoNSR, result, novoUltimoNSR)
+            resultado = oComu.ReceberRegistros(ultimoNSR, registros, novoUltimoNSR)
 
             If resultado = ComunicacaoKP1510.ResultadoComunicacao.OK Then
 
                 ' Opens in append mode, so each import adds to the records file instead of
                 ' replacing it.
                 Using sw As New StreamWriter(AppPath & "registros.txt", True, System.Text.Encoding.Default)
-                    sw.Write(result.ToString)
+                    sw.Write(registros.ToString)
                     sw.Close()
                 End Using
 
@@ -238,7 +238,7 @@ Public Class frmRECEBER
     End Function
 
     Private Sub ReceberArquivoTexto()
-        Dim res As String = ""
+        Dim nsr As String = ""
         Dim pis As String = ""
         Dim dta As String = ""
         Dim hor As String = ""
@@ -279,15 +279,15 @@ Public Class frmRECEBER
                                 pis = linha(0)
                                 dta = linha(1).Replace(".", "")
                                 ' The output line is record number, then "3", then the date
-                                ' without dots, then hhmm, then the third id. For example,
+                                ' without dots, then hhmm, then the PIS. For example,
                                 ' "08:15:30" becomes "0815". The time field needs at least five
                                 ' characters.
                                 hor = linha(2).Substring(0, 5).Replace(":", "")
-                                res = linha(3)
-                                maiorNSR = Math.Max(maiorNSR, CType(res, Integer))
+                                nsr = linha(3)
+                                maiorNSR = Math.Max(maiorNSR, CType(nsr, Integer))
 
                                 Using sw As New StreamWriter(AppPath & "registros.txt", True, System.Text.Encoding.Default)
-                                    sw.WriteLine(res.ToString & "3" & dta.ToString & hor.ToString & pis.ToString)
+                                    sw.WriteLine(nsr & "3" & dta & hor & pis)
                                     sw.Close()
                                 End Using
                             End If
@@ -301,8 +301,8 @@ Public Class frmRECEBER
             Next
 
             ' The highest number appended is stored, whatever the order of the files and lines. If
-            ' nothing was appended res stays empty and the stored number is left as it was.
-            If res <> "" Then
+            ' nothing was appended nsr stays empty and the stored number is left as it was.
+            If nsr <> "" Then
 
                 'Se nao tem "No Record" = True
                 SalvaValorConfig("UltimoNSR", maiorNSR.ToString)
